@@ -1,0 +1,43 @@
+Public Class PublishInfoPathTemplate
+    Enum enumPublishStatus
+        Submitted = 0
+        FileLocked = 1
+        ServerUnavailable = 2
+        DuplicateOnServer = -1
+    End Enum
+
+    ''' <summary>
+    ''' Returns an enumPublishStatus value. A file that cannot be added returns FileLocked before
+    ''' any server call.
+    ''' </summary>
+    Public Function Publish(ByVal LocalTemplateFilename As String) As Integer
+
+        Dim myBag As New InfoPathHelperSettings.PropertyBag
+        Dim objStatus As String
+        If myBag.AddFile(LocalTemplateFilename) = False Then Return enumPublishStatus.FileLocked
+
+        myBag.Add("URL", ClientFunctions.mySettings.Client.Servers(ClientFunctions.mySettings.Client.CurrentServer).Sitename)
+        myBag.Add("Status", "New Job")
+        ' Falls back to "User" when no login name is available.
+        myBag.Add("Source", IIf(ClientFunctions.myLogin.Name = "", "User", ClientFunctions.myLogin.Name))
+        myBag.Add("Server", ClientFunctions.myComputer.Name)
+        Dim propBag As String = myBag.Serialised
+        Dim myJob As New ClientFunctions.CurrentJob
+
+        Try
+            myJob.JobID = ClientFunctions.WSJobs.AddJob(ClientFunctions.mySettings.Client.JobType, propBag, objStatus)
+        Catch ex As Exception
+            Return enumPublishStatus.ServerUnavailable
+        End Try
+
+        ' Any non-empty objStatus from AddJob is reported as a duplicate, whatever its text.
+        If objStatus.Length > 0 Then
+            Return enumPublishStatus.DuplicateOnServer
+        End If
+
+        Return enumPublishStatus.Submitted
+
+
+    End Function
+
+End Class

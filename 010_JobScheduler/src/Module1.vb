@@ -1,0 +1,352 @@
+Imports System.Text.RegularExpressions
+
+Module Module1
+    Public fileCache, connectionString As String
+    Public mySettings As InfoPathHelperSettings.AppSettings
+    Public serverURL As String
+    Public SharePointBINPath As String
+    Public FormCategory As String
+    Public Enum enumNotifcationLevel
+        All = 3
+        Warnings = 2
+        Errors = 1
+    End Enum
+
+    Public Sub CheckJobStatus()
+        Dim xmlJobs As New Xml.XmlDocument
+        Dim allJobs As String
+        Dim xmlCurrentJobType As Xml.XmlNode
+        Dim xmlJobIDList As Xml.XmlNodeList
+        Dim intJobIndex As Integer
+        Dim currentJobType As String = ""
+        allJobs = GetLatestJobs()
+        xmlJobs.LoadXml(allJobs)
+        If xmlJobs.SelectNodes("//Contact").Count = 0 Then Exit Sub
+        For Each xmlCurrentJobType In xmlJobs.ChildNodes
+            If currentJobType <> xmlCurrentJobType("Contact")("name").InnerXml Then
+                currentJobType = xmlCurrentJobType("Contact")("name").InnerXml
+                xmlJobIDList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
+                If xmlJobIDList.Count > 0 Then
+                    'Says which job we last checked
+                    intJobIndex = 0
+                    'Says where the last action processed in that job..
+                    'So, we need to remember which job and which action so we can mark it as processed.
+                    Dim lastAction As Integer
+                    Dim jobHandledAlready As Boolean
+                    lastAction = CInt(xmlJobIDList.Item(0).ChildNodes(1).InnerText)
+                    'Loop Through all the jobs in this jobtype until we find one to Process
+                    Do While (intJobIndex < xmlJobIDList.Count) And Not jobHandledAlready
+                        If xmlJobIDList.Item(intJobIndex).ChildNodes(7).InnerText = "false" Or lastAction <> xmlJobIDList.Item(intJobIndex).ChildNodes(1).InnerText Then
+                            'Job Wasn't marked as running then process it for the next step
+                            'Or since we checked the other time another service mucked with it and changed the Action No
+                            Call ProcessThis(xmlJobIDList(intJobIndex), currentJobType)
+                            jobHandledAlready = True
+                        End If
+                        intJobIndex += 1
+                    Loop
+                    If Not jobHandledAlready Then
+                        Call ProcessThis(xmlJobIDList(0), currentJobType)
+                        UpdateAllJobSteps(currentJobType, lastAction + 1, "Processing")
+                    End If
+                End If
+            End If
+        Next xmlCurrentJobType
+    End Sub
+
+    Public Function ProcessThis(ByVal xmlCurrentJob As Xml.XmlNode, ByVal currentJobType As String) As Boolean
+        Dim strBat, strCommand As String
+        Dim NotificationLevel As enumNotifcationLevel
+        Dim runResult As Integer
+        Dim jobTypeID As Integer = CInt(xmlCurrentJob.ChildNodes(10).InnerText)
+        Dim jobTypeName As String = xmlCurrentJob.ChildNodes(0).InnerText
+        Dim jobID As Integer = CInt(xmlCurrentJob.ChildNodes(9).InnerText)
+        Dim actionID As Integer = CInt(xmlCurrentJob.ChildNodes(1).InnerText)
+        Dim actionName As String = xmlCurrentJob.ChildNodes(12).InnerText
+
+        Dim jobSource As String = xmlCurrentJob.ChildNodes(2).InnerText
+        Dim jobServer As String = xmlCurrentJob.ChildNodes(4).InnerText
+        Dim jobFileName As String = xmlCurrentJob.ChildNodes(5).InnerText
+        Dim subActionCommandLine As String = xmlCurrentJob.ChildNodes(8).InnerText
+        Dim jobFilter As String = xmlCurrentJob.ChildNodes(6).InnerText
+        Dim results As String = ""
+
+        ' substitute appropriate values from settings file (eventually configuration)
+        strCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobFilter).Replace("%Category%", FormCategory))
+        ' Add execution command here:
+        ' before each execution create the bat file.
+        strCommand = strCommand & " > " & fileCache & "\logging.log"
+
+        strBat = fileCache & "\batch.bat"
+
+        Dim sw As New System.IO.StreamWriter(strBat, False)
+        sw.WriteLine(strCommand)
+        sw.Close()
+
+        Try
+            UpdateJobRunning(jobID, True)
+            runResult = Shell(strBat, AppWinStyle.Hide, True, 240000)
+            results = GetResultsInfo(NotificationLevel)
+
+            If runResult <> 0 Then
+                InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted.", _
+                        jobServer, jobFileName, jobFilter, subActionCommandLine, results, enumNotifcationLevel.Errors)
+                ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
+                DeleteJob(jobID)
+                UpdateJobRunning(jobID, False)
+                Return False
+            End If
+
+            ' if we have processed the last action step, delete the job.
+            Dim subActionMax As Integer = MaximumSubActionStep(currentJobType)
+            If actionID = subActionMax Then
+                DeleteJob(jobID)
+                InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Job Completed Successfully", _
+                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+            Else
+                InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Successfully Run SubAction", _
+                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+                UpdateJobStep(jobID, actionID + 1, "Processing")
+            End If
+            Return True
+        Catch ex As Exception
+            InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted. " & ex.Message, _
+                        jobServer, jobFileName, jobFilter, strCommand, results, enumNotifcationLevel.Errors)
+            ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
+            DeleteJob(jobID)
+            UpdateJobRunning(jobID, False)
+            Return False
+        Finally
+            UpdateJobRunning(jobID, False)
+        End Try
+    End Function
+    Public Function GetResultsInfo(ByRef NotificationLevel As enumNotifcationLevel) As String
+        ' attempts to gather results information from the log file produced by the command.
+        Dim strResults As String
+
+        Dim sr As New System.IO.StreamReader(fileCache & "\logging.log")
+        strResults = sr.ReadToEnd()
+        Dim strCaseInvariantResults As String = strResults.ToUpper
+        sr.Close()
+        Dim mcErr As Match = Regex.Match(strCaseInvariantResults, "\d*\s+ERROR")
+        If (mcErr.Index > 0 AndAlso strCaseInvariantResults.Substring(mcErr.Index, 1) <> "0") Then
+            NotificationLevel = enumNotifcationLevel.Warnings
+        Else
+            If strCaseInvariantResults.ToUpper.IndexOf("FAILED") >= 0 Or strCaseInvariantResults.StartsWith("ERROR") Then
+                NotificationLevel = enumNotifcationLevel.Warnings
+            Else
+                Dim warn As Match = Regex.Match(strCaseInvariantResults, "\d*\s+WARNING")
+                If (warn.Index > 0 AndAlso strCaseInvariantResults.Substring(warn.Index, 1) <> "0") Then
+                    NotificationLevel = enumNotifcationLevel.Warnings
+                Else
+                    NotificationLevel = enumNotifcationLevel.All
+                End If
+            End If
+        End If
+        Return strResults
+    End Function
+    Public Function GetLatestJobsDS() As DataSet
+        Try
+            Dim objConnection As New SqlClient.SqlConnection(connectionString)
+            Dim strSQL As String = "select * from Jobs Order by CurrentAction DESC "
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, objConnection)
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+
+            Dim cnData As New DataSet()
+            objConnection.Open()
+            dbAdapter.Fill(cnData, "Contact")
+            objConnection.Close()
+
+            Return cnData
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                                EventLogEntryType.Error, 6276)
+            Return Nothing
+        End Try
+    End Function
+    Public Function MaximumSubActionStep(ByVal JobType As String) As Integer
+        Try
+            Dim objConnection As New SqlClient.SqlConnection(connectionString)
+            Dim strSQL As String = "Select MAX(SA.RunOrder) From SubActions SA, JobTypes JT Where SA.JobTypeID = JT.ID And JT.Name = @JobType "
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, objConnection)
+            dbCommand.Parameters.AddWithValue("@JobType", If(JobType, String.Empty))
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+
+            Dim cnData As New DataSet()
+            objConnection.Open()
+            dbAdapter.Fill(cnData, "Maximum")
+            objConnection.Close()
+
+            Return CInt(cnData.Tables(0).Rows(0).Item(0))
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                                EventLogEntryType.Error, 6276)
+
+            Return -1
+        End Try
+    End Function
+    Public Function UpdateJobStep(ByVal JobID As Integer, ByVal newActionNo As Integer, ByVal Status As String) As Boolean
+        Try
+            Dim db As New SqlClient.SqlConnection(connectionString)
+            Dim strSQL As String = "Update Jobs Set CurrentAction = " & newActionNo.ToString & ", Status = @Status Where ID = " & JobID.ToString
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
+            dbCommand.Parameters.AddWithValue("@Status", If(Status, String.Empty))
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+            Dim rowsAffected As Integer
+            db.Open()
+            rowsAffected = dbCommand.ExecuteNonQuery
+            db.Close()
+            Return (rowsAffected = 1)
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                                EventLogEntryType.Error, 6276)
+            Return False
+        End Try
+    End Function
+    Public Function UpdateAllJobSteps(ByVal currentJobType As String, ByVal newActionNo As Integer, ByVal Status As String) As Boolean
+        Try
+            Dim db As New SqlClient.SqlConnection(connectionString)
+            Dim strSQL As String = "Update Jobs Set CurrentAction = " & newActionNo.ToString & ", Status = @Status From Jobs JB, JobTypes JT Where JB.JobTypeID = JT.ID And JT.Name = @JobType"
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
+            dbCommand.Parameters.AddWithValue("@Status", If(Status, String.Empty))
+            dbCommand.Parameters.AddWithValue("@JobType", If(currentJobType, String.Empty))
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+            Dim rowsAffected As Integer
+            db.Open()
+            rowsAffected = dbCommand.ExecuteNonQuery
+            db.Close()
+            Return (rowsAffected <> 0)
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                    EventLogEntryType.Error, 6276)
+            Return False
+        End Try
+    End Function
+    Public Function UpdateJobRunning(ByVal JobID As Integer, ByVal Running As Boolean) As Boolean
+        Try
+            Dim db As New SqlClient.SqlConnection(connectionString)
+            Dim strSQL As String = "Update Jobs Set Locked = '" & Running.ToString & "' Where ID = " & JobID.ToString
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+            Dim rowsAffected As Integer
+            db.Open()
+            rowsAffected = dbCommand.ExecuteNonQuery
+            db.Close()
+            Return (rowsAffected = 1)
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+        EventLogEntryType.Error, 6276)
+            Return False
+        End Try
+    End Function
+    Public Function InsertAudit(ByVal JobTypeID As Integer, ByVal JobTypeName As String, ByVal JobID As Integer, ByVal ActionID As Integer, ByVal ActionName As String, ByVal Status As String, _
+                                ByVal Source As String, ByVal Filename As String, ByVal Server As String, ByVal CommandLine As String, ByVal Results As String, ByVal Notification As enumNotifcationLevel) As Boolean
+        Dim db As New SqlClient.SqlConnection(connectionString)
+        Dim rowsAffected As Integer
+        Dim sqlQuery As String = "Insert Into Audit (JobTypeID, JobTypeName, JobID, ActionID, ActionName, DateTime, Status, Source, Filename, Server, CommandLine, ActionResults, Notification) " & _
+                "values (" & JobTypeID.ToString & ", @JobTypeName, " & JobID.ToString & "," & ActionID.ToString & ", @ActionName, '" & Format(Now, "yyyy-MMM-dd HH:mm:ss") & "', @Status, " _
+                & "@Source, @Filename, @Server, @CommandLine, @ActionResults, " & Val(Notification).ToString & ")"
+        Dim statusText As String = Status.Replace("'", "&quot;")
+        Dim resultsText As String = Results.Replace("'", "&quot;")
+
+        Try
+            Dim sqlCommand As New SqlClient.SqlCommand(sqlQuery, db)
+            sqlCommand.Parameters.AddWithValue("@JobTypeName", If(JobTypeName, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@ActionName", If(ActionName, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@Status", statusText)
+            sqlCommand.Parameters.AddWithValue("@Source", If(Source, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@Filename", If(Filename, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@Server", If(Server, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@CommandLine", If(CommandLine, String.Empty))
+            sqlCommand.Parameters.AddWithValue("@ActionResults", resultsText)
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(sqlCommand)
+            db.Open()
+            rowsAffected = sqlCommand.ExecuteNonQuery
+            Return (rowsAffected = 1)
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & ex.StackTrace, _
+        EventLogEntryType.Error, 6276)
+            rowsAffected = -1
+            Return (rowsAffected <> 0)
+        Finally
+            db.Close()
+        End Try
+    End Function
+    Public Function GetLatestJobs() As String
+        Try
+            ' initialize objects for data access
+            Dim db As New SqlClient.SqlConnection(mySettings.Server.DBConnection)
+            Dim sqlQuery As String = "Select JT.name, JB.CurrentAction, JB.Status, JB.Locked, JB.Source, JB.Filename, JB.Server, " & _
+            "SA.GateKeeper, SA.CommandLine, JB.ID as JobID, JT.ID, JT.DeleteDuplicates, SA.Name as ActionName From JobTypes JT, Jobs JB, SubActions SA Where JT.id = JB.JobTypeID And JB.CurrentAction = SA.RunOrder And JT.id = SA.JobTypeID Order by JT.name, JB.CurrentAction DESC "
+
+            ' create command and adapter
+            Dim sqlCommand As New SqlClient.SqlCommand(sqlQuery, db)
+            Dim dtAdapter As New SqlClient.SqlDataAdapter(sqlCommand)
+
+            'create dataset and fill with schema and data
+            Dim dataset As New DataSet()
+            db.Open()
+
+
+            dtAdapter.Fill(dataset, "Contact")
+            db.Close()
+            Return dataset.GetXml
+
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                                EventLogEntryType.Error, 6276)
+            Return ""
+        End Try
+    End Function
+    Public Function DeleteJob(ByVal JobID As Integer) As Boolean
+        Try
+            Dim db As New SqlClient.SqlConnection(mySettings.Server.DBConnection)
+            Dim strSQL As String = "Delete From Jobs Where ID = " & JobID.ToString
+            Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
+            Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
+            Dim rowsAffected As Integer
+            db.Open()
+            rowsAffected = dbCommand.ExecuteNonQuery
+            db.Close()
+            Return (rowsAffected = 1)
+        Catch ex As Exception
+            EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
+                    EventLogEntryType.Error, 6276)
+            Return False
+        End Try
+    End Function
+    Public Function RunAllSTSADMCommands(ByVal xsnFile As String) As Boolean
+
+        Dim strCommand As String
+        Dim strBIN As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN\stsadm.exe"
+        Dim strURL As String = "http://portal.example/"
+
+        strCommand = strBIN & " -o DeActivateFormTemplate -url " & strURL & " -filename " & xsnFile
+
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o RemoveFormTemplate -filename " & xsnFile
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o execadmsvcjobs "
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o verifyformtemplate -filename " & xsnFile
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o UploadFormTemplate -filename " & xsnFile
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o execadmsvcjobs "
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o setformtemplateproperty -filename " & xsnFile & " -pn category -pv ""iELS Forms"""
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+        strCommand = strBIN & " -o ActivateFormTemplate -url " & strURL & " -filename " & xsnFile
+        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+
+
+        Return True
+    End Function
+
+End Module
