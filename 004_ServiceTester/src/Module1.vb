@@ -13,6 +13,14 @@ Module Module1
 
     Public mySettings As InfoPathHelperSettings.AppSettings
 
+    Sub Main()
+        mySettings = New InfoPathHelperSettings.AppSettings
+        mySettings.LoadServerSettings()
+        connectionString = mySettings.Server.DBConnection
+        fileCache = mySettings.Server.FileCache
+        CheckJobStatus()
+    End Sub
+
     Public Sub CheckJobStatus()
         Dim xmlDoc As New XmlDocument
         Dim strLastContact As String

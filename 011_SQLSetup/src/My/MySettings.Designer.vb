@@ -44,3 +44,17 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.SQLSetup.My.MySettings
+            Get
+                Return Global.SQLSetup.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
