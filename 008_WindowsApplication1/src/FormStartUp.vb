@@ -3,6 +3,7 @@ Imports System.Threading
 Public Class FormStartUp
 
     Private splashScreen As SplashScreen1
+    Private appLock As IO.FileStream
     Public Function GetUserName() As String
         If TypeOf My.User.CurrentPrincipal Is Security.Principal.WindowsPrincipal Then
 
@@ -22,9 +23,13 @@ Public Class FormStartUp
             ' The mutex name is in the session-local namespace, so only one copy runs per logon
             ' session.
             AppMutex = New Mutex(False, "Local\" & My.Application.Info.Title, firstInstance)
+            ' Mono's named mutexes are seen only inside one process, so a lock on a file finds another copy.
+            appLock = New IO.FileStream(IO.Path.Combine(IO.Path.GetTempPath(), My.Application.Info.Title & ".lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            Try : appLock.Lock(0, 1) : Catch ex As IO.IOException : firstInstance = False : End Try
 
             If firstInstance = False Then
                 Application.Exit()
+                Exit Sub
             End If
 
             'set up splashscreen:
