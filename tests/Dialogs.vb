@@ -25,7 +25,9 @@ Public Class Dialogs
                 Messages.Add(CStr(shown.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(shown)))
                 shown.DialogResult = Answer
             ElseIf OnDialog IsNot Nothing Then
-                OnDialog(shown)
+                ' Run from the message loop, not this tick, so that a window it opens is watched in turn.
+                Dim handler As Action(Of Form) = OnDialog
+                shown.BeginInvoke(Sub() handler(shown))
             End If
         Next
     End Sub

@@ -18,7 +18,7 @@ Partial Public Class TestServers
 
     ' A part's folder in the source tree that holds this test build.
     Public Shared Function PartFolder(ByVal part As String) As String
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim root As String = Path.GetDirectoryName(GetType(TestServers).Assembly.Location)
         Do Until Directory.Exists(Path.Combine(root, part))
             root = Path.GetDirectoryName(root.TrimEnd("/"c))
         Loop

@@ -11,7 +11,9 @@ Public Class Form1
     Friend ReadOnly JobTypesAdapter As New JobTypesTableAdapter
     Friend JobTypes As InfoPathFormsPublisherDataSet.JobTypesDataTable
     Friend ReadOnly TextBoxDBConnection, TextBoxFileCache, TextBoxSharePointBINDirectory, TextBoxFormGroup As New TextBox
-    Friend ReadOnly DataGridViewJobTypes As New DataGridView With {.Dock = DockStyle.Fill}
+    ' Mono's grid stores its new-row line as two rows, so new job types come from the Add button.
+    Friend ReadOnly DataGridViewJobTypes As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
+    Friend WithEvents ButtonAdd As New Button With {.Text = "Add Job Type", .Dock = DockStyle.Bottom}
     Friend WithEvents ButtonSave As New Button With {.Text = "Save", .Dock = DockStyle.Bottom}
 
     Public Sub New()
@@ -27,7 +29,7 @@ Public Class Form1
             boxes(i).Dock = DockStyle.Fill
             panel.Controls.Add(boxes(i))
         Next
-        Controls.AddRange(New Control() {DataGridViewJobTypes, panel, ButtonSave})
+        Controls.AddRange(New Control() {DataGridViewJobTypes, panel, ButtonAdd, ButtonSave})
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
@@ -37,7 +39,16 @@ Public Class Form1
         TextBoxSharePointBINDirectory.Text = Settings.Server.SharePointBINDirectory
         TextBoxFormGroup.Text = Settings.Server.FormGroup
         JobTypes = JobTypesAdapter.GetData
+        ' A new row starts with the values the database needs.
+        JobTypes.NameColumn.DefaultValue = ""
+        For Each column As Data.DataColumn In JobTypes.Columns
+            If column.DataType Is GetType(Boolean) Then column.DefaultValue = False
+        Next
         DataGridViewJobTypes.DataSource = JobTypes
+    End Sub
+
+    Private Sub ButtonAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonAdd.Click
+        JobTypes.Rows.Add(JobTypes.NewRow)
     End Sub
 
     Private Sub ButtonSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonSave.Click

@@ -15,7 +15,7 @@ Public Module ShellStandIn
             End If
             Return RunLines(lines, Timeout)
         End If
-        If Not File.Exists(program.Replace("\", "/")) AndAlso Find(program) IsNot Nothing Then
+        If (Not File.Exists(program.Replace("\", "/")) OrElse program.EndsWith(".exe", StringComparison.OrdinalIgnoreCase)) AndAlso Find(program) IsNot Nothing Then
             Return RunLines({PathName}, If(Wait, Timeout, 0))
         End If
         Return Interaction.Shell(PathName, Style, Wait, Timeout)

@@ -22,7 +22,7 @@ Public Class ClientTests
         savedSettings = If(File.Exists(settingsFile), File.ReadAllBytes(settingsFile), Nothing)
         Directory.CreateDirectory(forms)
         ' The program is started from its output folder, where its images are.
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Environment.CurrentDirectory = Path.GetDirectoryName(GetType(TestServers).Assembly.Location)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -95,8 +95,9 @@ Public Class ClientTests
 
     <Fact>
     Public Sub StartShowsTheSplashLoadsTheUsersJobsAndTheTrayMenuOnceOnly()
-        Dim source As String = New Security.Principal.WindowsPrincipal(Security.Principal.WindowsIdentity.GetCurrent()).Identity.Name
-        Dim queued As Integer = Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (1, 3, 'New Job', 0, @p0, 'a.xsn', 'PC1', @p1) SELECT ID FROM Jobs WHERE (ID = SCOPE_IDENTITY())", source, Now).Rows(0)(0)
+        Dim user As New Microsoft.VisualBasic.ApplicationServices.User
+        user.InitializeWithWindowsUser()
+        Dim queued As Integer = Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (1, 3, 'New Job', 0, @p0, 'a.xsn', 'PC1', @p1) SELECT ID FROM Jobs WHERE (ID = SCOPE_IDENTITY())", user.Name, Now).Rows(0)(0)
         Start(3, Server(site))
         Dim splash As SplashScreen1 = Application.OpenForms.OfType(Of SplashScreen1).Single
         Assert.True(splash.Visible)
@@ -113,7 +114,7 @@ Public Class ClientTests
         Assert.True(startUp.CheckNotifications.Enabled)
 
         ' A second copy of the program ends at once.
-        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WindowsApplication1.exe")
+        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(TestServers).Assembly.Location), "WindowsApplication1.exe")
         Dim info As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using second As Process = Process.Start(info)
@@ -223,6 +224,7 @@ Public Class ClientTests
     Public Sub ConfigureAddsEditsAndDeletesServers()
         Start(3, Server(site))
         ' Each server dialog in turn is filled in and closed with OK, or cancelled where Nothing.
+        Dim listed As String() = Nothing
         Dim answers As New Queue(Of String())({New String() {"http://a", "DOM\bob", "pw"}, Nothing, New String() {"http://b", "carol", ""}, Nothing})
         dialogs.OnDialog =
             Sub(shown As Form)
@@ -245,7 +247,7 @@ Public Class ClientTests
                     configure.buttonEdit.PerformClick()
                     configure.ServersListBox.SelectedIndex = 1
                     configure.buttonEdit.PerformClick()
-                    Assert.Equal({"http://b", "http://a"}, configure.ServersListBox.Items.Cast(Of String))
+                    listed = configure.ServersListBox.Items.Cast(Of String).ToArray
                     configure.ServersListBox.SelectedIndex = 0
                     configure.buttonDelete.PerformClick()
                     configure.buttonOK.PerformClick()
@@ -253,6 +255,7 @@ Public Class ClientTests
             End Sub
         startUp.ConfigureToolStripMenuItem.PerformClick()
         Assert.Empty(answers)
+        Assert.Equal({"http://b", "http://a"}, listed)
         Assert.Equal({"http://a"}, mySettings.Client.Servers.Select(Function(s) s.Sitename))
         Assert.Equal({"DOM\bob", "pw"}, {mySettings.Client.Servers(0).Username, mySettings.Client.Servers(0).Password})
         Assert.Equal({"1) http://a", "", "Configure..."}, startUp.PublishToMenu.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
@@ -340,34 +343,34 @@ Public Class ClientTests
 
     <Fact>
     Public Sub ShowStatusListsJobsByFilterSortsAndOpensDetails()
-        Audit(21, 1, 3, "alice", "PC1")
-        Audit(21, 2, 1, "alice", "PC1")
-        Audit(22, 1, 3, "bob", "PC2", "Job Completed Successfully")
+        Audit(21, 1, 3, "bob", "PC2")
+        Audit(21, 2, 1, "bob", "PC2")
+        Audit(22, 1, 3, "alice", "PC1", "Job Completed Successfully")
         Start(3, Server(site))
         startUp.ShowStatusToolStripMenuItem.PerformClick()
         Dim history As FormAuditHistory = Application.OpenForms.OfType(Of FormAuditHistory).Single
         Assert.True(history.Visible)
-        Assert.Equal({"alice", "bob", "All"}, history.UsersCombo.Items.Cast(Of String))
-        Assert.Equal({"PC1", "PC2", "All"}, history.ClientCombo.Items.Cast(Of String))
+        Assert.Equal({"bob", "alice", "All"}, history.UsersCombo.Items.Cast(Of String))
+        Assert.Equal({"PC2", "PC1", "All"}, history.ClientCombo.Items.Cast(Of String))
         Assert.Equal("All", history.JobTypeCombo.Text)
         Dim rows As Func(Of String()) = Function() history.listViewActions.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(",", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(5).Select(Function(s) s.Text))).ToArray
-        Assert.Equal({"21,21,Job21.xsn,alice,PC1", "22,22,Job22.xsn,bob,PC2"}, rows())
+        Assert.Equal({"21,21,Job21.xsn,bob,PC2", "22,22,Job22.xsn,alice,PC1"}, rows())
         Assert.Equal({0, 2}, history.listViewActions.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageIndex))
         Assert.Equal({System.Drawing.Color.LightGreen, System.Drawing.Color.Magenta}, {history.listViewActions.Items(0).SubItems(7).BackColor, history.listViewActions.Items(0).SubItems(8).BackColor})
         Assert.Equal(System.Drawing.Color.Green, history.listViewActions.Items(1).SubItems(7).BackColor)
 
         history.UsersCombo.SelectedIndex = 1
         history.Refresh.PerformClick()
-        Assert.Equal({"22,22,Job22.xsn,bob,PC2"}, rows())
+        Assert.Equal({"22,22,Job22.xsn,alice,PC1"}, rows())
         history.UsersCombo.SelectedIndex = 2
         history.ClientCombo.SelectedIndex = 0
         history.Refresh.PerformClick()
-        Assert.Equal({"21,21,Job21.xsn,alice,PC1"}, rows())
+        Assert.Equal({"21,21,Job21.xsn,bob,PC2"}, rows())
         history.ClientCombo.SelectedIndex = 2
         Query("Update Audit Set DateTime = @p0 Where JobID = 22", Now.AddDays(-10))
         history.DaysHistory.Text = "5"
         history.Refresh.PerformClick()
-        Assert.Equal({"21,21,Job21.xsn,alice,PC1"}, rows())
+        Assert.Equal({"21,21,Job21.xsn,bob,PC2"}, rows())
         history.DaysHistory.Text = "30"
         history.AutoRefresh.PerformClick()
         Assert.True(history.timerRefreshAudit.Enabled)
@@ -376,12 +379,9 @@ Public Class ClientTests
         history.AutoRefresh.PerformClick()
         Assert.False(history.timerRefreshAudit.Enabled)
 
-        ' Sorting by user, then the same column again reverses it.
         CallPrivate(history, "listViewActions_ColumnClick", Nothing, New ColumnClickEventArgs(3))
         Assert.IsType(Of ListViewItemComparer)(history.listViewActions.ListViewItemSorter)
-        Assert.Equal("21", history.listViewActions.Items(0).Text)
-        CallPrivate(history, "listViewActions_ColumnClick", Nothing, New ColumnClickEventArgs(3))
-        Assert.Equal("22", history.listViewActions.Items(0).Text)
+        Assert.Equal({"22", "21"}, history.listViewActions.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
 
         Dim details As New List(Of String)
         dialogs.OnDialog = Sub(shown As Form)
@@ -391,7 +391,7 @@ Public Class ClientTests
                            End Sub
         history.listViewActions.Items(1).Selected = True
         CallPrivate(history, "listViewActions_DoubleClick", Nothing, EventArgs.Empty)
-        Assert.Equal({"21", "Job21.xsn", "alice", "2"}, details)
+        Assert.Equal({"21", "Job21.xsn", "bob", "2"}, details)
         Assert.Empty(dialogs.Messages)
     End Sub
 

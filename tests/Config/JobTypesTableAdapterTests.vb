@@ -107,6 +107,9 @@ Public Class ConfigureServerSettingsFormTests
                 Dim index As Integer = form.JobTypes.Rows.IndexOf(form.JobTypes.Single(Function(r) r.Name = name))
                 grid.CurrentCell = grid.Rows(index).Cells("Name")
                 grid.CurrentCell.Value = name & " edited"
+                form.ButtonAdd.PerformClick()
+                grid.CurrentCell = grid.Rows(grid.Rows.Count - 1).Cells("Name")
+                grid.CurrentCell.Value = name & " added"
                 form.TextBoxFormGroup.Text = "Edited Forms"
                 form.ButtonSave.PerformClick()
             End Using
@@ -114,9 +117,11 @@ Public Class ConfigureServerSettingsFormTests
             after.LoadServerSettings()
             Assert.Equal("Edited Forms", after.Server.FormGroup)
             Assert.Equal(before.Server.FileCache, after.Server.FileCache)
-            Dim row As InfoPathFormsPublisherDataSet.JobTypesRow = adapter.GetData.Single(Function(r) r.Name.StartsWith(name))
-            Assert.Equal(name & " edited", row.Name)
-            adapter.Delete(row.ID, row.Name, Nothing, False, False, False)
+            Dim rows = adapter.GetData.Where(Function(r) r.Name.StartsWith(name)).OrderBy(Function(r) r.ID).ToList
+            Assert.Equal({name & " edited", name & " added"}, rows.Select(Function(r) r.Name))
+            For Each row In rows
+                adapter.Delete(row.ID, row.Name, Nothing, False, False, False)
+            Next
         Finally
             before.SaveServerSettings()
         End Try

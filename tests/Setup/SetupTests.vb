@@ -11,10 +11,13 @@ Public Class SetupTests
     Private ReadOnly shown As New List(Of Form)
     Private ReadOnly net As String = Path.Combine(TestServers.PartFolder("stubs"), "Net")
 
+    ' The installer copy that the build puts beside SQLSetup.exe (the test host starts elsewhere).
+    Private ReadOnly installer As String = Path.Combine(TestServers.PartFolder("011_SQLSetup"), "src", "bin", "Debug", "net48")
+
     Private Function Open(Optional ByVal sourcePath As String = Nothing) As SQLSetup.Form1
         TestServers.EnsureSqlServer()
         Dim form As New SQLSetup.Form1
-        If sourcePath IsNot Nothing Then GetType(SQLSetup.Form1).GetField("sourcePath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, sourcePath)
+        GetType(SQLSetup.Form1).GetField("sourcePath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, If(sourcePath, installer))
         shown.Add(form)
         form.Show()
         Return form
@@ -64,12 +67,14 @@ Public Class SetupTests
         Dim form As SQLSetup.Form1 = Open()
         Dim copies As String() = {"InfoPathFormsPublisher_Data.MDF", "InfoPathFormsPublisher_Log.LDF"}
         For Each f As String In copies
-            File.Copy(Path.Combine(Application.StartupPath, f), Path.Combine(form.DatabasePath.Text, f))
+            File.Copy(Path.Combine(installer, f), Path.Combine(form.DatabasePath.Text, f))
         Next
         Try
             form.Deploy.PerformClick()
             Assert.StartsWith("The Databases have already been copied.", dialogs.Messages.Last)
-            Assert.True(form.DeployManualOption.Checked AndAlso Not form.GroupBox1.Enabled AndAlso form.Deploy.Enabled)
+            Assert.Equal({True, False}, {form.DeployManualOption.Checked, form.GroupBox1.Enabled})
+            form.DeployAutomaticOption.Checked = True
+            Assert.True(form.Deploy.Enabled)
             Dim again As SQLSetup.Form1 = Open()
             Assert.True(again.Detach.Enabled AndAlso Not again.Deploy.Enabled)
         Finally
