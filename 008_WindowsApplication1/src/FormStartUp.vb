@@ -114,6 +114,8 @@ Public Class FormStartUp
         If Not mySettings Is Nothing Then
             mySettings.SaveClientSettings()
         End If
+        ' Mono's finaliser of a shown tray icon fails once the display connection is closed.
+        NotifyIcon1.Visible = False
     End Sub
     Private Sub CheckNotifications_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckNotifications.Tick
         Dim lastJob As CurrentJob

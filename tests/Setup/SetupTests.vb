@@ -33,7 +33,7 @@ Public Class SetupTests
     ' Net Start or Stop as an administrator would type it; gives the scheduler's process id once its lock file shows it.
     Private Function Scheduler(ByVal verb As String) As Integer
         Process.Start(New ProcessStartInfo(Path.Combine(net, "Net"), verb & " InfoPathPublishingScheduler") With {.UseShellExecute = False}).WaitForExit()
-        Dialogs.WaitFor(Function() File.Exists(Lock) = (verb = "Start"))
+        Dialogs.WaitFor(Function() If(verb = "Start", File.Exists(Lock) AndAlso File.ReadAllText(Lock).Trim <> "", Not File.Exists(Lock)))
         Return If(File.Exists(Lock), CInt(File.ReadAllText(Lock)), 0)
     End Function
 
