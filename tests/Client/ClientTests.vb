@@ -409,6 +409,16 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub AuditHistorySortsTheStartColumnByDayAndTimeAndOthersAsText()
+        Dim item As Func(Of String, ListViewItem) = Function(text) New ListViewItem({"", "1", "a.xsn", text, "PC1", text, "0:01"})
+        Dim byStart As New ListViewItemComparer(5)
+        Assert.True(byStart.Compare(item("05 Dec 10:00:00"), item("15 Dec 09:00:00")) < 0)
+        Assert.True(byStart.Compare(item("15 Dec 10:00:00"), item("15 Dec 09:00:00")) > 0)
+        Assert.Equal(0, byStart.Compare(item("15 Dec 09:00:00"), item("15 Dec 09:00:00")))
+        Assert.True(New ListViewItemComparer(3).Compare(item("15 Dec 09:00:00"), item("05 Dec 10:00:00")) > 0)
+    End Sub
+
+    <Fact>
     Public Sub GetFilesListsTemplatesOfAllSubfoldersNewestFirst()
         Template("old.xsn", Now.AddHours(-2))
         Template("deep/er/NEW.XSN", Now)
