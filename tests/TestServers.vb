@@ -40,6 +40,10 @@ Partial Public Class TestServers
             FileCache = Path.Combine(data, "FileCache")
             Directory.CreateDirectory(FileCache)
             Dim settings As New InfoPathHelperSettings.AppSettings
+            ' The machine's own settings file comes back when the tests end.
+            Dim machineFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "InfoPath Publisher", "ServerSettings.xml")
+            Dim machine As Byte() = If(File.Exists(machineFile), File.ReadAllBytes(machineFile), Nothing)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If machine Is Nothing Then File.Delete(machineFile) Else File.WriteAllBytes(machineFile, machine)
             settings.Server.DBConnection = "Data Source=127.0.0.1," & port & ";Initial Catalog=InfoPathFormsPublisher;User ID=sa;Password=sa"
             settings.Server.FileCache = FileCache
             settings.Server.SharePointBINDirectory = Path.Combine(stubs, "stsadm", "bin", "Debug", "net48")
