@@ -55,9 +55,18 @@ Partial Public Class TestServers
 
     Public Shared Sub ClearJobsAndAudit()
         EnsureSqlServer()
-        Using c As New SqlConnection(ConnectionString)
-            c.Open()
-            Call New SqlCommand("Delete From Jobs Delete From Audit", c).ExecuteNonQuery()
-        End Using
+        Query("Delete From Jobs Delete From Audit")
     End Sub
+
+    ' Runs SQL against the tests' database with @p0, @p1, ... taken from values.
+    Public Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
+        Using connection As New SqlConnection(ConnectionString), adapter As New SqlDataAdapter(sql, connection)
+            For i As Integer = 0 To values.Length - 1
+                adapter.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Dim table As New DataTable
+            adapter.Fill(table)
+            Return table
+        End Using
+    End Function
 End Class

@@ -73,7 +73,6 @@ Module Program
                 If msg Is Nothing Then Exit Do
                 If (status And &H8) <> 0 Then sess.Database = sess.LoginDatabase ' reset connection
                 Dim w As New TokenWriter
-                Dim size = packetSize
                 Select Case type
                     Case &H12
                         Send(s, {&H0, &H0, &H1A, &H0, &H6, &H1, &H0, &H20, &H0, &H1, &H2, &H0, &H21, &H0, &H1, &H3, &H0, &H22, &H0, &H0, &H4, &H0, &H22, &H0, &H1, &HFF,

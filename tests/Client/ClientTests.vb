@@ -71,17 +71,6 @@ Public Class ClientTests
         Return file
     End Function
 
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Using connection As New SqlConnection(TestServers.ConnectionString), adapter As New SqlDataAdapter(sql, connection)
-            For i As Integer = 0 To values.Length - 1
-                adapter.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Dim table As New DataTable
-            adapter.Fill(table)
-            Return table
-        End Using
-    End Function
-
     Private Shared Sub Audit(ByVal jobID As Integer, ByVal actionID As Integer, ByVal level As Integer, Optional ByVal source As String = "alice", Optional ByVal computer As String = "PC1", Optional ByVal status As String = "Successfully Run SubAction")
         JobScheduler.Module1.connectionString = TestServers.ConnectionString
         JobScheduler.Module1.InsertAudit(1, "Publish Form Template", jobID, actionID, "Step " & actionID, status, source, "C:\forms\Job" & jobID & ".xsn", computer, "stsadm", "done", level)
@@ -97,7 +86,7 @@ Public Class ClientTests
     Public Sub StartShowsTheSplashLoadsTheUsersJobsAndTheTrayMenuOnceOnly()
         Dim user As New Microsoft.VisualBasic.ApplicationServices.User
         user.InitializeWithWindowsUser()
-        Dim queued As Integer = Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (1, 3, 'New Job', 0, @p0, 'a.xsn', 'PC1', @p1) SELECT ID FROM Jobs WHERE (ID = SCOPE_IDENTITY())", user.Name, Now).Rows(0)(0)
+        Dim queued As Integer = TestServers.Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (1, 3, 'New Job', 0, @p0, 'a.xsn', 'PC1', @p1) SELECT ID FROM Jobs WHERE (ID = SCOPE_IDENTITY())", user.Name, Now).Rows(0)(0)
         Start(3, Server(site))
         Dim splash As SplashScreen1 = Application.OpenForms.OfType(Of SplashScreen1).Single
         Assert.True(splash.Visible)
@@ -154,7 +143,7 @@ Public Class ClientTests
         Click(items("2"))
         Assert.Equal("Do you wish to publish the Template:" & Path.Combine(forms, "F5.xsn"), dialogs.Messages.Last)
         Dim job As CurrentJob = CurrentJobs(1)
-        Dim row As DataRow = Query("Select JobTypeID, Status, Source, Server, Filename From Jobs Where ID = @p0", job.JobID).Rows(0)
+        Dim row As DataRow = TestServers.Query("Select JobTypeID, Status, Source, Server, Filename From Jobs Where ID = @p0", job.JobID).Rows(0)
         Assert.Equal({"1", "New Job", "F5.xsn"}, {CStr(row("JobTypeID")), row("Status"), Path.GetFileName(row("Filename"))})
         Assert.Equal(0, job.Stage)
 
@@ -163,7 +152,7 @@ Public Class ClientTests
         Assert.Equal(2, CurrentJobs.Count)
         Assert.Equal("Duplicate Removed", startUp.NotifyIcon1.BalloonTipTitle)
         Assert.Equal(job.JobID, startUp.NotifyIcon1.Tag)
-        Assert.Equal(1, Query("Select ID From Jobs").Rows.Count)
+        Assert.Equal(1, TestServers.Query("Select ID From Jobs").Rows.Count)
 
         Using New FileStream(CStr(items("1").Tag), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
             Click(items("1"))
@@ -179,7 +168,7 @@ Public Class ClientTests
         Dim publisher As New PublishInfoPathTemplate
         Assert.Equal(PublishInfoPathTemplate.enumPublishStatus.Submitted, publisher.Publish(file))
         Assert.Equal(PublishInfoPathTemplate.enumPublishStatus.DuplicateOnServer, publisher.Publish(file))
-        Assert.Equal(1, Query("Select ID From Jobs Where Filename Like '%P.xsn'").Rows.Count)
+        Assert.Equal(1, TestServers.Query("Select ID From Jobs Where Filename Like '%P.xsn'").Rows.Count)
         Using New FileStream(file, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
             Assert.Equal(PublishInfoPathTemplate.enumPublishStatus.FileLocked, publisher.Publish(file))
         End Using
@@ -189,7 +178,7 @@ Public Class ClientTests
 
     <Fact>
     Public Sub JobTypeAndPublishToMenusChooseAndCheckTheirEntry()
-        Query("Insert Into JobTypes (Name, ServerConcurrency, FarmConcurrency, DeleteDuplicates) values ('Retract', 0, 0, 0)")
+        TestServers.Query("Insert Into JobTypes (Name, ServerConcurrency, FarmConcurrency, DeleteDuplicates) values ('Retract', 0, 0, 0)")
         Try
             Template("a.xsn", Now)
             Start(3, Server(site), Wrong())
@@ -216,7 +205,7 @@ Public Class ClientTests
             startUp.QuitToolStripMenuItem.PerformClick()
             Assert.Equal({CInt(types(1).Tag), 0}, {Saved.JobType, Saved.CurrentServer})
         Finally
-            Query("Delete From JobTypes Where Name = 'Retract'")
+            TestServers.Query("Delete From JobTypes Where Name = 'Retract'")
         End Try
     End Sub
 
@@ -367,7 +356,7 @@ Public Class ClientTests
         history.Refresh.PerformClick()
         Assert.Equal({"21,21,Job21.xsn,bob,PC2"}, rows())
         history.ClientCombo.SelectedIndex = 2
-        Query("Update Audit Set DateTime = @p0 Where JobID = 22", Now.AddDays(-10))
+        TestServers.Query("Update Audit Set DateTime = @p0 Where JobID = 22", Now.AddDays(-10))
         history.DaysHistory.Text = "5"
         history.Refresh.PerformClick()
         Assert.Equal({"21,21,Job21.xsn,bob,PC2"}, rows())

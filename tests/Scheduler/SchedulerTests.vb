@@ -26,23 +26,12 @@ Public Class SchedulerTests
         Tester.fileCache = settings.Server.FileCache
     End Sub
 
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Using connection As New SqlConnection(TestServers.ConnectionString), adapter As New SqlDataAdapter(sql, connection)
-            For i As Integer = 0 To values.Length - 1
-                adapter.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Dim table As New DataTable
-            adapter.Fill(table)
-            Return table
-        End Using
-    End Function
-
     Private Shared Function JobTypeID() As Integer
-        Return CInt(Query("Select Min(ID) From JobTypes").Rows(0)(0))
+        Return CInt(TestServers.Query("Select Min(ID) From JobTypes").Rows(0)(0))
     End Function
 
     Private Shared Function Steps() As Integer
-        Return CInt(Query("Select Count(*) From SubActions Where JobTypeID = @p0", JobTypeID()).Rows(0)(0))
+        Return CInt(TestServers.Query("Select Count(*) From SubActions Where JobTypeID = @p0", JobTypeID()).Rows(0)(0))
     End Function
 
     ' A template sent by the tray client and queued by the web service's AddJob.
@@ -59,7 +48,7 @@ Public Class SchedulerTests
     End Function
 
     Private Shared Function Audit() As DataTable
-        Return Query("Select ActionID, Status, Notification, ActionResults From Audit Order By ID")
+        Return TestServers.Query("Select ActionID, Status, Notification, ActionResults From Audit Order By ID")
     End Function
 
     <Fact>
@@ -75,7 +64,7 @@ Public Class SchedulerTests
             Assert.Equal(Enumerable.Range(1, Steps()), rows.Select(Function(r) CInt(r("ActionID"))))
             Assert.All(rows.Take(rows.Length - 1), Sub(r) Assert.Equal("Successfully Run SubAction", r("Status")))
             Assert.Equal("Job Completed Successfully", rows.Last()("Status"))
-            Assert.Equal(0, Query("Select * From Jobs").Rows.Count)
+            Assert.Equal(0, TestServers.Query("Select * From Jobs").Rows.Count)
             Assert.Equal({1, 2, 3}, File.ReadAllBytes(installed))
             Assert.Equal({"category=Forms", "activated=http://localhost/"}, File.ReadAllLines(installed & ".properties"))
         Finally
@@ -92,7 +81,7 @@ Public Class SchedulerTests
         Dim row As DataRow = Audit().Rows.Cast(Of DataRow).Single
         Assert.StartsWith("Could not run command. Job will be deleted.", row("Status"))
         Assert.Equal(1, CInt(row("Notification")))
-        Assert.Equal(0, Query("Select * From Jobs").Rows.Count)
+        Assert.Equal(0, TestServers.Query("Select * From Jobs").Rows.Count)
     End Sub
 
     <Fact>
@@ -129,7 +118,7 @@ Public Class SchedulerTests
         Dim row As DataRow = Audit().Rows.Cast(Of DataRow).Single
         Assert.Equal(1, CInt(row("ActionID")))
         Assert.Equal("Successfully Run SubAction", row("Status"))
-        Dim job As DataRow = Query("Select CurrentAction, Locked From Jobs Where ID = @p0", jobID).Rows(0)
+        Dim job As DataRow = TestServers.Query("Select CurrentAction, Locked From Jobs Where ID = @p0", jobID).Rows(0)
         Assert.Equal(2, CInt(job("CurrentAction")))
         Assert.False(CBool(job("Locked")))
     End Sub
@@ -137,10 +126,10 @@ Public Class SchedulerTests
     <Fact>
     Public Sub TesterDeletesAJobWhoseFileNameHasBatchMetaCharacters()
         For Each name As String In {"a&b.xsn", "a|b.xsn", "a<b.xsn", "a>b.xsn", "a^b.xsn", "a""b.xsn", "a%b.xsn", "a" & vbCr & "b.xsn", "a" & vbLf & "b.xsn"}
-            Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (@p0, 1, 'New Job', 0, 'alice', @p1, 'PC1', @p2)", JobTypeID(), name, Format(Now, "yyyy-MMM-dd HH:mm:ss"))
+            TestServers.Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (@p0, 1, 'New Job', 0, 'alice', @p1, 'PC1', @p2)", JobTypeID(), name, Format(Now, "yyyy-MMM-dd HH:mm:ss"))
             Tester.CheckJobStatus()
             Assert.Equal("Invalid file name. Job will be deleted.", Audit().Rows.Cast(Of DataRow).Last()("Status"))
-            Assert.Equal(0, Query("Select * From Jobs").Rows.Count)
+            Assert.Equal(0, TestServers.Query("Select * From Jobs").Rows.Count)
         Next
         Assert.Equal(9, Audit().Rows.Count)
     End Sub

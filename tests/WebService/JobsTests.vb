@@ -9,17 +9,6 @@ Public Class JobsTests
         TestServers.ClearJobsAndAudit()
     End Sub
 
-    Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
-        Using connection As New SqlConnection(TestServers.ConnectionString), adapter As New SqlDataAdapter(sql, connection)
-            For i As Integer = 0 To values.Length - 1
-                adapter.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Dim table As New DataTable
-            adapter.Fill(table)
-            Return table
-        End Using
-    End Function
-
     Private Shared Function Values(ByVal xml As String, ByVal name As String) As String()
         Return XElement.Parse(xml).Descendants(name).Select(Function(e) e.Value).ToArray
     End Function
@@ -28,7 +17,7 @@ Public Class JobsTests
     Private Shared Sub Audit(ByVal jobID As Integer, ByVal actionID As Integer, ByVal source As String, ByVal server As String, ByVal jobTypeName As String, Optional ByVal daysAgo As Integer = 0)
         JobScheduler.Module1.connectionString = TestServers.ConnectionString
         JobScheduler.Module1.InsertAudit(1, jobTypeName, jobID, actionID, "Step " & actionID, "Successfully Run SubAction", source, "Form.xsn", server, "stsadm", "Operation completed successfully.", JobScheduler.Module1.enumNotifcationLevel.All)
-        If daysAgo > 0 Then Query("Update Audit Set DateTime = @p0 Where JobID = @p1 And ActionID = @p2", Now.AddDays(-daysAgo), jobID, actionID)
+        If daysAgo > 0 Then TestServers.Query("Update Audit Set DateTime = @p0 Where JobID = @p1 And ActionID = @p2", Now.AddDays(-daysAgo), jobID, actionID)
     End Sub
 
     Private Shared Function Bag(ByVal template As String, Optional ByVal source As String = "alice") As String
@@ -67,7 +56,7 @@ Public Class JobsTests
         Assert.Equal("", duplicate)
         Dim cached As String = Path.Combine(TestServers.FileCache, "Expenses.xsn")
         Assert.Equal(New Byte() {1, 2, 3}, File.ReadAllBytes(cached))
-        Dim job As DataRow = Query("Select JobTypeID, CurrentAction, Status, Locked, Source, Server, Filename, Started From Jobs Where ID = @p0", id).Rows.Cast(Of DataRow).Single
+        Dim job As DataRow = TestServers.Query("Select JobTypeID, CurrentAction, Status, Locked, Source, Server, Filename, Started From Jobs Where ID = @p0", id).Rows.Cast(Of DataRow).Single
         Assert.Equal({1, 1, "New Job", False, "alice", "PC1", cached}, job.ItemArray.Take(7).ToArray)
         Assert.InRange(CDate(job("Started")), Now.AddMinutes(-1), Now.AddMinutes(1))
     End Sub
@@ -81,7 +70,7 @@ Public Class JobsTests
 
         Dim second As Integer = jobs.AddJob(1, Bag("Expenses.xsn"), duplicate)
         Assert.Equal({first.ToString}, Values(duplicate, "JobID"))
-        Assert.Equal({other, second}, Query("Select ID From Jobs Order By ID").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray)
+        Assert.Equal({other, second}, TestServers.Query("Select ID From Jobs Order By ID").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray)
     End Sub
 
     <Fact>
@@ -126,7 +115,7 @@ Public Class JobsTests
         Audit(id, 1, "alice", "PC1", "Publish")
         Assert.Equal({"New Job"}, Values(jobs.GetAuditRecordsAndStatus(id.ToString), "JobStatus"))
 
-        Query("Delete From Jobs Where ID = @p0", id)
+        TestServers.Query("Delete From Jobs Where ID = @p0", id)
         Dim done As String = jobs.GetAuditRecordsAndStatus(id.ToString)
         Assert.Equal({"1"}, Values(done, "ActionID"))
         Assert.Empty(Values(done, "JobStatus"))
@@ -145,12 +134,12 @@ Public Class JobsTests
 
     <Fact>
     Public Sub GetJobsTypesAndMaximumSubActionStepReadTheJobTypes()
-        Dim types As DataTable = Query("Select ID, Name From JobTypes Order By ID")
+        Dim types As DataTable = TestServers.Query("Select ID, Name From JobTypes Order By ID")
         Dim jobs As New Jobs
         Dim xml As String = jobs.GetJobsTypes()
         Assert.Equal(types.Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString).ToArray, Values(xml, "Name"))
         Dim name As String = types.Rows(0)("Name")
-        Assert.Equal(Query("Select Max(RunOrder) From SubActions Where JobTypeID = @p0", types.Rows(0)("ID")).Rows(0)(0), jobs.MaximumSubActionStep(name))
+        Assert.Equal(TestServers.Query("Select Max(RunOrder) From SubActions Where JobTypeID = @p0", types.Rows(0)("ID")).Rows(0)(0), jobs.MaximumSubActionStep(name))
     End Sub
 
     <Fact>
@@ -182,7 +171,7 @@ Public Class JobsTests
             answer = client.UploadString(TestServers.EnsureWebService(), envelope)
         End Using
         Dim id As String = Values(answer, "{http://tempuri.org/}AddJobResult").Single
-        Assert.Equal({id}, Query("Select ID From Jobs Where Filename = @p0", Path.Combine(TestServers.FileCache, "Expenses.xsn")).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+        Assert.Equal({id}, TestServers.Query("Select ID From Jobs Where Filename = @p0", Path.Combine(TestServers.FileCache, "Expenses.xsn")).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
         Assert.Equal({""}, Values(answer, "{http://tempuri.org/}Duplicate"))
     End Sub
 End Class
