@@ -65,6 +65,8 @@ Public Class FormAuditHistory
     Private Function LoadView(ByVal User As String, ByVal Computer As String, ByVal JobTypeName As String, ByVal Days As Integer) As Boolean
         'Process column heads..then find details
 
+        ' The sorter is off while the rows are filled: each Add sorts, before the item has its sub items.
+        Dim sorter As IComparer = listViewActions.ListViewItemSorter
         Try
             Dim JobList As String
             JobList = ClientFunctions.WSJobs.GetAuditRecords(User, Computer, JobTypeName, Days)
@@ -77,6 +79,7 @@ Public Class FormAuditHistory
             ' The list is cleared only after the XML parses, so a bad response leaves the old rows
             ' on screen.
             listViewActions.Items.Clear()
+            listViewActions.ListViewItemSorter = Nothing
             ' The image order must match level - 1: Error, Warning, Information. The files are
             ' read from the current directory, and a missing file ends the load with False.
             Dim il As New ImageList
@@ -188,6 +191,8 @@ Public Class FormAuditHistory
         Catch ex As Exception
             'what was the message?
             Return False
+        Finally
+            listViewActions.ListViewItemSorter = sorter
         End Try
     End Function
 

@@ -25,7 +25,11 @@ Public Class FormStartUp
             AppMutex = New Mutex(False, "Local\" & My.Application.Info.Title, firstInstance)
             ' Mono's named mutexes are seen only inside one process, so a lock on a file finds another copy.
             appLock = New IO.FileStream(IO.Path.Combine(IO.Path.GetTempPath(), My.Application.Info.Title & ".lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
-            Try : appLock.Lock(0, 1) : Catch ex As IO.IOException : firstInstance = False : End Try
+            Try
+                appLock.Lock(0, 1)
+            Catch ex As IO.IOException
+                firstInstance = False
+            End Try
 
             If firstInstance = False Then
                 Application.Exit()

@@ -371,6 +371,9 @@ Public Class ClientTests
         CallPrivate(history, "listViewActions_ColumnClick", Nothing, New ColumnClickEventArgs(3))
         Assert.IsType(Of ListViewItemComparer)(history.listViewActions.ListViewItemSorter)
         Assert.Equal({"22", "21"}, history.listViewActions.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        ' A refresh lists every job again, in the sorted column's order.
+        history.Refresh.PerformClick()
+        Assert.Equal({"22,22,Job22.xsn,alice,PC1", "21,21,Job21.xsn,bob,PC2"}, rows())
 
         Dim details As New List(Of String)
         dialogs.OnDialog = Sub(shown As Form)

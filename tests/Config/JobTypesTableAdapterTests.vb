@@ -126,4 +126,28 @@ Public Class ConfigureServerSettingsFormTests
             before.SaveServerSettings()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub FormWithNoDatabaseSaysSoAndSavesTheServerSettings()
+        TestServers.EnsureSqlServer()
+        Dim before As New AppSettings
+        before.LoadServerSettings()
+        Try
+            Using dialogs As New Dialogs, form As New Form1
+                ' Nothing listens on port 1.
+                form.JobTypesAdapter.Connection = New SqlConnection("Data Source=127.0.0.1,1;Initial Catalog=InfoPathFormsPublisher;User ID=sa;Password=sa;Connect Timeout=1")
+                form.Show()
+                Assert.StartsWith("Cannot read the job types", dialogs.Messages.Single)
+                Assert.Equal(before.Server.FileCache, form.TextBoxFileCache.Text)
+                form.TextBoxFormGroup.Text = "Offline Forms"
+                form.ButtonSave.PerformClick()
+            End Using
+            Dim after As New AppSettings
+            after.LoadServerSettings()
+            Assert.Equal("Offline Forms", after.Server.FormGroup)
+            Assert.Equal(before.Server.DBConnection, after.Server.DBConnection)
+        Finally
+            before.SaveServerSettings()
+        End Try
+    End Sub
 End Class
