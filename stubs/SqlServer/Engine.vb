@@ -9,6 +9,9 @@ Public Class SqlErr
         MyBase.New(message)
         Me.Number = number : Me.Cls = cls
     End Sub
+    Public Shared Function CannotOpen(ByVal database As String) As SqlErr
+        Return New SqlErr(4060, 11, "Cannot open database """ & database & """ requested by the login. The login failed.")
+    End Function
 End Class
 
 ' One statement's outcome: a result set, a row count, a database change or an error.
@@ -43,9 +46,10 @@ Public Class Tok
     End Property
 End Class
 
-' The name -> database file catalog, kept in the data folder.
+' The name -> database file catalog, kept in the data folder; Saves counts its changes.
 Public Class Catalog
     Public Shared DataFolder As String
+    Public Shared Saves As Integer
     Public Shared Function Load() As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         d("master") = Path.Combine(DataFolder, "master.db")
@@ -59,6 +63,7 @@ Public Class Catalog
         Return d
     End Function
     Public Shared Sub Save(ByVal d As Dictionary(Of String, String))
+        Saves += 1
         File.WriteAllLines(Path.Combine(DataFolder, "catalog.txt"), d.Where(Function(x) x.Key <> "master").Select(Function(x) x.Key & vbTab & x.Value).ToArray)
     End Sub
 End Class
@@ -67,7 +72,7 @@ Public Class Session
     Public Database As String = "master"
     Public LoginDatabase As String = "master"
     Private conn As SqliteConnection
-    Private connFile As String
+    Private connFile As String, connSaves As Integer
     Private Shared ReadOnly gate As New Object
     Private Shared ReadOnly Starters As String() = {"SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "DROP", "USE", "EXEC", "EXECUTE", "ALTER", "DECLARE", "PRINT", "SET"}
     Private Shared ReadOnly Keywords As String() = {"WHERE", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL", "AS", "SET", "FROM", "GROUP", "ORDER", "END", "NULL", "AND", "OR", "NOT", "THEN", "ELSE", "ASC", "DESC"}
@@ -79,13 +84,14 @@ Public Class Session
 
     Private Function Db() As SqliteConnection
         Dim f As String = Nothing
-        If Not Catalog.Load().TryGetValue(Database, f) Then Throw New SqlErr(911, 16, "Database '" & Database & "' does not exist. Make sure that the name is entered correctly.")
+        If Not Catalog.Load().TryGetValue(Database, f) Then Close() : Throw SqlErr.CannotOpen(Database)
         If Database <> "master" AndAlso Not File.Exists(f) Then Throw New SqlErr(945, 14, "Database '" & Database & "' cannot be opened due to inaccessible files or insufficient memory or disk space.")
-        If conn Is Nothing OrElse connFile <> f Then
+        ' A detach and attach under the same name and path leaves a new file there.
+        If conn Is Nothing OrElse connFile <> f OrElse connSaves <> Catalog.Saves Then
             Close()
             conn = New SqliteConnection("Data Source=" & f)
             conn.Open()
-            connFile = f
+            connFile = f : connSaves = Catalog.Saves
         End If
         Return conn
     End Function

@@ -83,7 +83,7 @@ Module Program
                         If db = "" Then db = "master"
                         packetSize = Math.Max(512, BitConverter.ToInt32(msg, 8))
                         If Not Catalog.Load().ContainsKey(db) Then
-                            w.Err(New SqlErr(4060, 11, "Cannot open database """ & db & """ requested by the login. The login failed."))
+                            w.Err(SqlErr.CannotOpen(db))
                             w.Err(New SqlErr(18456, 14, "Login failed for user '" & LoginString(msg, 40) & "'."))
                             w.Done(&HFD, &H2, 0, 0)
                         Else
