@@ -7,12 +7,8 @@ Imports System.Text.RegularExpressions
 Public Module ShellStandIn
     Public Function Shell(ByVal PathName As String, Optional ByVal Style As AppWinStyle = AppWinStyle.MinimizedFocus, Optional ByVal Wait As Boolean = False, Optional ByVal Timeout As Integer = -1) As Integer
         Dim program As String = Split(PathName)(0)
-        If Regex.IsMatch(program, "\.(bat|cmd)$", RegexOptions.IgnoreCase) Then
+        If Regex.IsMatch(program, "\.bat$", RegexOptions.IgnoreCase) Then
             Dim lines As String() = File.ReadAllLines(program.Replace("\", "/"))
-            If Not Wait Then
-                Threading.ThreadPool.QueueUserWorkItem(Sub() RunLines(lines, -1))
-                Return 0
-            End If
             Return RunLines(lines, Timeout)
         End If
         If (Not File.Exists(program.Replace("\", "/")) OrElse program.EndsWith(".exe", StringComparison.OrdinalIgnoreCase)) AndAlso Find(program) IsNot Nothing Then
@@ -21,9 +17,9 @@ Public Module ShellStandIn
         Return Interaction.Shell(PathName, Style, Wait, Timeout)
     End Function
 
-    ' The program of a command line: a quoted path, an unquoted path up to .exe/.bat/.cmd, or the first word.
+    ' The program of a command line: a quoted path, an unquoted path up to .exe/.bat, or the first word.
     Private Function Split(ByVal line As String) As String()
-        Dim m As Match = Regex.Match(line.Trim(), "^(?:""([^""]*)""|(.*?\.(?:exe|bat|cmd))(?=\s|$)|(\S+))\s*(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        Dim m As Match = Regex.Match(line.Trim(), "^(?:""([^""]*)""|(.*?\.(?:exe|bat))(?=\s|$)|(\S+))\s*(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         Return {m.Groups(1).Value & m.Groups(2).Value & m.Groups(3).Value, m.Groups(4).Value}
     End Function
 

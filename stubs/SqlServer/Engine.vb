@@ -24,7 +24,7 @@ Public Class Result
 End Class
 
 Public Class Tok
-    Public Kind As Char ' I name, B [name] or "name", S string, V @variable, N number, O symbol
+    Public Kind As Char ' I name, B [name], S string, V @variable, N number, O symbol
     Public Text As String
     Public Sub New(ByVal kind As Char, ByVal text As String)
         Me.Kind = kind : Me.Text = text
@@ -74,8 +74,7 @@ Public Class Session
     Private conn As SqliteConnection
     Private connFile As String, connSaves As Integer
     Private Shared ReadOnly gate As New Object
-    Private Shared ReadOnly Starters As String() = {"SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "DROP", "USE", "EXEC", "EXECUTE", "ALTER", "DECLARE", "PRINT", "SET"}
-    Private Shared ReadOnly Keywords As String() = {"WHERE", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL", "AS", "SET", "FROM", "GROUP", "ORDER", "END", "NULL", "AND", "OR", "NOT", "THEN", "ELSE", "ASC", "DESC"}
+    Private Shared ReadOnly Starters As String() = {"SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "USE", "EXEC"}
 
     Public Sub Close()
         If conn IsNot Nothing Then conn.Dispose()
@@ -85,7 +84,6 @@ Public Class Session
     Private Function Db() As SqliteConnection
         Dim f As String = Nothing
         If Not Catalog.Load().TryGetValue(Database, f) Then Close() : Throw SqlErr.CannotOpen(Database)
-        If Database <> "master" AndAlso Not File.Exists(f) Then Throw New SqlErr(945, 14, "Database '" & Database & "' cannot be opened due to inaccessible files or insufficient memory or disk space.")
         ' A detach and attach under the same name and path leaves a new file there.
         If conn Is Nothing OrElse connFile <> f OrElse connSaves <> Catalog.Saves Then
             Close()
@@ -120,13 +118,10 @@ Public Class Session
                 i += 1
             ElseIf s.Substring(i).StartsWith("--") Then
                 j = s.IndexOf(vbLf, i) : i = If(j < 0, s.Length, j + 1)
-            ElseIf s.Substring(i).StartsWith("/*") Then
-                j = s.IndexOf("*/", i + 2) : i = If(j < 0, s.Length, j + 2)
             ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso i + 1 < s.Length AndAlso s(i + 1) = "'"c) Then
                 If c <> "'"c Then i += 1
                 j = i + 1
                 Do
-                    If j >= s.Length Then Throw New SqlErr(105, 15, "Unclosed quotation mark after the character string '" & s.Substring(i + 1) & "'.")
                     If s(j) = "'"c Then
                         If j + 1 < s.Length AndAlso s(j + 1) = "'"c Then j += 2 Else Exit Do
                     Else
@@ -134,9 +129,8 @@ Public Class Session
                     End If
                 Loop
                 l.Add(New Tok("S"c, s.Substring(i, j - i + 1))) : i = j + 1
-            ElseIf c = "["c OrElse c = """"c Then
-                j = s.IndexOf(If(c = "["c, "]"c, """"c), i + 1)
-                If j < 0 Then Throw New SqlErr(105, 15, "Unclosed quotation mark after the character string '" & s.Substring(i + 1) & "'.")
+            ElseIf c = "["c Then
+                j = s.IndexOf("]"c, i + 1)
                 l.Add(New Tok("B"c, s.Substring(i, j - i + 1))) : i = j + 1
             ElseIf c = "@"c OrElse Char.IsLetter(c) OrElse c = "_"c OrElse c = "#"c Then
                 j = i + 1
@@ -151,12 +145,7 @@ Public Class Session
                 End While
                 l.Add(New Tok("N"c, s.Substring(i, j - i))) : i = j
             Else
-                Dim two = If(i + 1 < s.Length, s.Substring(i, 2), "")
-                If Array.IndexOf({"<=", ">=", "<>", "!=", "||"}, two) >= 0 Then
-                    l.Add(New Tok("O"c, two)) : i += 2
-                Else
-                    l.Add(New Tok("O"c, c.ToString)) : i += 1
-                End If
+                l.Add(New Tok("O"c, c.ToString)) : i += 1
             End If
         End While
         Return l
@@ -173,11 +162,7 @@ Public Class Session
                 cur = New List(Of Tok) : Continue For
             End If
             If depth = 0 AndAlso t.Kind = "I"c AndAlso cur.Count > 0 AndAlso Starters.Contains(t.Text.ToUpperInvariant) Then
-                Dim prev = cur(cur.Count - 1)
-                Dim inside = t.K("SELECT") AndAlso (prev.K("UNION") OrElse prev.K("ALL") OrElse prev.K("EXCEPT") OrElse prev.K("INTERSECT") OrElse
-                    (cur(0).K("INSERT") AndAlso Not cur.Any(Function(x) x.K("VALUES")))) OrElse
-                    (t.K("SET") AndAlso cur(0).K("UPDATE") AndAlso Not cur.Any(Function(x) x.K("SET")))
-                If Not inside Then all.Add(cur) : cur = New List(Of Tok)
+                all.Add(cur) : cur = New List(Of Tok)
             End If
             cur.Add(t)
         Next
@@ -196,12 +181,8 @@ Public Class Session
             Return r
         ElseIf w = "CREATE" AndAlso second = "DATABASE" Then
             CreateDatabase(st(2).Name)
-        ElseIf w = "DROP" AndAlso second = "DATABASE" Then
-            Detach(st(2).Name, True)
-        ElseIf w = "EXEC" OrElse w = "EXECUTE" Then
+        ElseIf w = "EXEC" Then
             Procedure(st)
-        ElseIf w = "SET" Then
-            ' session options (NOCOUNT, FMTONLY, ...) have no effect here
         ElseIf w = "CREATE" AndAlso second = "TABLE" Then
             CreateTable(st)
         Else
@@ -223,11 +204,9 @@ Public Class Session
         Catalog.Save(cat)
     End Sub
 
-    Private Sub Detach(ByVal name As String, ByVal deleteFiles As Boolean)
+    Private Sub Detach(ByVal name As String)
         Dim cat = Catalog.Load()
         If Not cat.ContainsKey(name) OrElse name = "master" Then Throw New SqlErr(15010, 16, "The database '" & name & "' does not exist. Supply a valid database name.")
-        If connFile = cat(name) Then Close()
-        If deleteFiles Then File.Delete(cat(name))
         cat.Remove(name)
         Catalog.Save(cat)
     End Sub
@@ -241,22 +220,10 @@ Public Class Session
                 If cat.ContainsKey(args(0)) Then Throw New SqlErr(1801, 16, "Database '" & args(0) & "' already exists. Choose a different database name.")
                 Dim f = Path.GetFullPath(args(1).Replace("\", "/"))
                 If Not File.Exists(f) Then Throw New SqlErr(5120, 16, "Unable to open the physical file """ & args(1) & """. Operating system error 2: ""2(The system cannot find the file specified.)"".")
-                Try
-                    Using c As New SqliteConnection("Data Source=" & f)
-                        c.Open()
-                        Using cmd As New SqliteCommand("select count(*) from sqlite_master", c)
-                            cmd.ExecuteScalar()
-                        End Using
-                    End Using
-                Catch e As SqliteException
-                    Throw New SqlErr(5172, 16, "The header for file '" & args(1) & "' is not a valid database file header.")
-                End Try
                 cat(args(0)) = f
                 Catalog.Save(cat)
             Case "sp_detach_db"
-                Detach(args(0), False)
-            Case Else
-                Throw New SqlErr(2812, 16, "Could not find stored procedure '" & st(1).Name & "'.")
+                Detach(args(0))
         End Select
     End Sub
 
@@ -273,16 +240,11 @@ Public Class Session
             If t.Text = ")" Then depth -= 1
             If depth < 0 Then Exit For
             If depth = 0 AndAlso t.Text = "," Then items.Add(cur) : cur = New List(Of Tok) : Continue For
-            If Not (t.K("CLUSTERED") OrElse t.K("NONCLUSTERED")) Then cur.Add(t)
+            cur.Add(t)
         Next
         items.Add(cur)
         Dim defs As New List(Of String), bits As New List(Of String), dates As New List(Of String)
-        Dim identity = items.Any(Function(it) it.Any(Function(t) t.K("IDENTITY")))
         For Each it In items
-            If it(0).K("CONSTRAINT") OrElse it(0).K("PRIMARY") Then
-                If Not identity Then defs.Add(Join(it, Nothing))
-                Continue For
-            End If
             Dim col = "[" & it(0).Name & "]", type = it(1).Text.ToLowerInvariant
             If it.Any(Function(t) t.K("IDENTITY")) Then defs.Add(col & " INTEGER PRIMARY KEY AUTOINCREMENT") : Continue For
             Dim rest = it.Skip(2).ToList
@@ -291,7 +253,6 @@ Public Class Session
                 If rest(1).Kind = "N"c Then size = CInt(rest(1).Text)
                 rest.RemoveRange(0, 3)
             End If
-            rest.RemoveAll(Function(t) t.K("PRIMARY") OrElse t.K("KEY")) ' only the identity column is a key here
             Dim decl = type & If(type.Contains("char"), "(" & If(size < 0, "max", size.ToString) & ")", "")
             If decl.EndsWith("(max)") Then decl = decl.Replace("(max)", "(2147483647)")
             defs.Add(col & " " & decl & " " & Join(rest, Nothing) & If(size > 0, " CHECK (length(" & col & ") <= " & size & ")", ""))
@@ -303,7 +264,7 @@ Public Class Session
             Dim months = String.Join(" ", {"jan", "feb", "mar", "apr", "may", "jun", "jul", "aug", "sep", "oct", "nov", "dec"}.Select(Function(m, n) "WHEN '" & m & "' THEN '" & (n + 1).ToString("00") & "'"))
             Dim sets = bits.Select(Function(c) c & " = CASE WHEN typeof(" & c & ")='text' THEN CASE lower(trim(" & c & ")) WHEN 'true' THEN 1 WHEN 'false' THEN 0 ELSE " & c & " END ELSE " & c & " END").Concat(
                 dates.Select(Function(c) c & " = CASE WHEN " & c & " GLOB '[0-9][0-9][0-9][0-9]-[A-Za-z][A-Za-z][A-Za-z]-*' THEN coalesce(substr(" & c & ",1,5) || CASE lower(substr(" & c & ",6,3)) " & months & " END || substr(" & c & ",9), " & c & ") " &
-                    "WHEN " & c & " GLOB '[0-9][0-9][0-9][0-9]-[0-9][0-9]-[0-9][0-9]' THEN " & c & " || ' 00:00:00' WHEN " & c & " GLOB '[0-9][0-9][0-9][0-9]-[0-9][0-9]-[0-9][0-9]T*' THEN replace(" & c & ",'T',' ') ELSE " & c & " END"))
+                    "ELSE " & c & " END"))
             Dim body = " BEGIN UPDATE [" & table & "] SET " & String.Join(", ", sets) & " WHERE rowid = NEW.rowid; END"
             cmds.Add("CREATE TRIGGER [" & table & "_tsql_i] AFTER INSERT ON [" & table & "]" & body)
             cmds.Add("CREATE TRIGGER [" & table & "_tsql_u] AFTER UPDATE OF " & String.Join(", ", bits.Concat(dates)) & " ON [" & table & "]" & body)
@@ -327,17 +288,6 @@ Public Class Session
                 i += 1
             ElseIf t.K("SCOPE_IDENTITY") Then
                 l.Add(New Tok("I"c, "last_insert_rowid"))
-            ElseIf t.Kind = "V"c AndAlso t.Text.ToUpperInvariant = "@@IDENTITY" Then
-                l.AddRange({New Tok("I"c, "last_insert_rowid"), New Tok("O"c, "("), New Tok("O"c, ")")})
-            ElseIf t.Kind = "V"c AndAlso t.Text.ToUpperInvariant = "@@ROWCOUNT" Then
-                l.AddRange({New Tok("I"c, "changes"), New Tok("O"c, "("), New Tok("O"c, ")")})
-            ElseIf t.K("GETDATE") Then
-                l.AddRange({New Tok("I"c, "strftime"), New Tok("O"c, "("), New Tok("S"c, "'%Y-%m-%d %H:%M:%S'"), New Tok("O"c, ","), New Tok("S"c, "'now'"), New Tok("O"c, ","), New Tok("S"c, "'localtime'"), New Tok("O"c, ")")})
-                i += 2
-            ElseIf t.K("ISNULL") Then
-                l.Add(New Tok("I"c, "ifnull"))
-            ElseIf t.K("LEN") Then
-                l.Add(New Tok("I"c, "length"))
             Else
                 l.Add(t)
             End If
@@ -378,31 +328,17 @@ Public Class Session
         Dim fromI = IndexAt0(toks, "FROM", setI + 1)
         If setI < 0 OrElse fromI < 0 Then Return toks
         Dim whereI = IndexAt0(toks, "WHERE", fromI + 1)
-        Dim target = toks(1).Name, table = target, tAlias = target
+        Dim target = toks(1).Name, tAlias = target
         Dim fr = toks.GetRange(fromI + 1, If(whereI < 0, toks.Count, whereI) - fromI - 1)
-        Dim plain = Function(t As Tok) t.IsName AndAlso Not Keywords.Contains(t.Text.ToUpperInvariant)
         For j = 0 To fr.Count - 1
             If Not (fr(j).IsName AndAlso String.Equals(fr(j).Name, target, StringComparison.OrdinalIgnoreCase)) Then Continue For
-            If j > 0 AndAlso fr(j - 1).Text = "." OrElse j + 1 < fr.Count AndAlso fr(j + 1).Text = "." Then Continue For
             Dim k = j + 1
-            If k < fr.Count AndAlso fr(k).K("AS") Then k += 1
-            If k < fr.Count AndAlso plain(fr(k)) Then
-                tAlias = fr(k).Name
-            Else
-                Dim p = j - 1
-                If p >= 0 AndAlso fr(p).K("AS") Then p -= 1
-                If p >= 0 AndAlso plain(fr(p)) Then table = fr(p).Name
-            End If
+            If k < fr.Count AndAlso fr(k).IsName Then tAlias = fr(k).Name
             Exit For
         Next
-        Dim l As New List(Of Tok) From {toks(0), New Tok("B"c, "[" & table & "]"), toks(setI)}
+        Dim l As New List(Of Tok) From {toks(0), New Tok("B"c, "[" & target & "]"), toks(setI)}
         For i = setI + 1 To fromI - 1
-            Dim t = toks(i)
-            If t.IsName AndAlso i + 1 < fromI AndAlso toks(i + 1).Text = "." AndAlso (t.Name.Equals(tAlias, StringComparison.OrdinalIgnoreCase) OrElse t.Name.Equals(table, StringComparison.OrdinalIgnoreCase)) Then
-                i += 1
-            Else
-                l.Add(t)
-            End If
+            l.Add(toks(i))
         Next
         l.AddRange({New Tok("I"c, "WHERE"), New Tok("I"c, "rowid"), New Tok("I"c, "IN"), New Tok("O"c, "("), New Tok("I"c, "SELECT"), New Tok("B"c, "[" & tAlias & "]"), New Tok("O"c, "."), New Tok("I"c, "rowid"), toks(fromI)})
         l.AddRange(toks.Skip(fromI + 1))
@@ -413,7 +349,7 @@ Public Class Session
     ' Column names as SQL Server gives them: the tAlias, or the column as written, or none.
     Private Shared Function SelectNames(ByVal toks As List(Of Tok)) As List(Of String)
         Dim i = 1
-        If i < toks.Count AndAlso (toks(i).K("DISTINCT") OrElse toks(i).K("ALL")) Then i += 1
+        If i < toks.Count AndAlso toks(i).K("DISTINCT") Then i += 1
         Dim fromI = IndexAt0(toks, "FROM", i)
         Dim items As New List(Of List(Of Tok)), cur As New List(Of Tok), depth = 0
         For j = i To If(fromI < 0, toks.Count, fromI) - 1
@@ -432,12 +368,7 @@ Public Class Session
             Dim isRef = Enumerable.Range(0, n).All(Function(k) If(k Mod 2 = 0, it(k).IsName, it(k).Text = ".")) AndAlso n Mod 2 = 1
             If n >= 3 AndAlso it(n - 2).K("AS") Then
                 names.Add(last.Name)
-            ElseIf n >= 3 AndAlso it(0).IsName AndAlso it(1).Text = "=" Then
-                names.Add(it(0).Name)
             ElseIf isRef Then
-                names.Add(last.Name)
-            ElseIf n >= 2 AndAlso (last.IsName OrElse last.Kind = "S"c) AndAlso Not Keywords.Contains(last.Text.ToUpperInvariant) AndAlso
-                    (it(n - 2).Text = ")" OrElse "IBSN".Contains(it(n - 2).Kind)) AndAlso it(n - 2).Text <> "." Then
                 names.Add(last.Name)
             Else
                 names.Add("")
@@ -497,25 +428,20 @@ Public Class Session
         Return res
     End Function
 
-    ' int, bigint, bit, datetime, float or nvarchar (size in characters, -1 for max).
+    ' int, bit, datetime or nvarchar (size in characters, -1 for max).
     Private Shared Function ColumnType(ByVal decl As String, ByVal values As IEnumerable(Of Object), ByRef size As Integer) As String
         Dim m = Text.RegularExpressions.Regex.Match(decl, "^\s*(\w+)\s*(\(\s*(\d+))?")
         Dim base = m.Groups(1).Value
         If m.Groups(3).Success Then size = CInt(Math.Min(CLng(m.Groups(3).Value), Integer.MaxValue))
         If size > 4000 Then size = -1
         Select Case base
-            Case "int", "integer", "smallint", "tinyint" : Return "int"
-            Case "bigint" : Return "bigint"
+            Case "int", "integer" : Return "int"
             Case "bit" : Return "bit"
-            Case "datetime", "smalldatetime", "date", "datetime2" : Return "datetime"
-            Case "float", "real", "double", "decimal", "numeric", "money" : Return "float"
+            Case "datetime" : Return "datetime"
             Case "" 
                 Dim v = values.Where(Function(x) Not IsDBNull(x) AndAlso x IsNot Nothing).ToList
                 size = -1
-                If v.All(Function(x) TypeOf x Is Long) Then Return If(v.All(Function(x) CLng(x) >= Integer.MinValue AndAlso CLng(x) <= Integer.MaxValue), "int", "bigint")
-                If v.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Double) Then Return "float"
-                If v.All(Function(x) TypeOf x Is DateTime) Then Return "datetime"
-                If v.All(Function(x) TypeOf x Is Boolean) Then Return "bit"
+                If v.All(Function(x) TypeOf x Is Long) Then Return "int"
                 Return "nvarchar"
             Case Else
                 Return "nvarchar"

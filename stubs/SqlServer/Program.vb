@@ -178,17 +178,9 @@ Module Program
         Next
     End Sub
 
+    ' sp_executesql, which SqlClient names by its id: the statement, the parameter list, then the parameters.
     Private Sub Rpc(ByVal w As TokenWriter, ByVal sess As Session, ByVal msg As Byte())
-        Dim p = BitConverter.ToInt32(msg, 0)
-        Dim nameLen = BitConverter.ToUInt16(msg, p) : p += 2
-        Dim proc As String
-        If nameLen = &HFFFF Then
-            Dim id = BitConverter.ToUInt16(msg, p) : p += 2
-            proc = If(id = 10, "sp_executesql", "proc " & id)
-        Else
-            proc = Encoding.Unicode.GetString(msg, p, nameLen * 2) : p += nameLen * 2
-        End If
-        p += 2
+        Dim p = BitConverter.ToInt32(msg, 0) + 6
         Dim values As New List(Of Object), names As New List(Of String)
         Dim err As SqlErr = Nothing
         Try
@@ -203,14 +195,12 @@ Module Program
         Dim results As List(Of Result)
         If err IsNot Nothing Then
             results = New List(Of Result) From {New Result With {.Err = err}}
-        ElseIf proc.ToLowerInvariant = "sp_executesql" AndAlso values.Count > 0 Then
+        Else
             Dim params As New Dictionary(Of String, Object)
             For i = 2 To values.Count - 1
                 params(names(i)) = values(i)
             Next
             results = sess.ExecuteBatch(CStr(values(0)), params)
-        Else
-            results = sess.ExecuteBatch("EXEC " & proc & " " & String.Join(", ", values.Select(Function(v) "'" & CStr(v).Replace("'", "''") & "'")), New Dictionary(Of String, Object))
         End If
         WriteResults(w, results, True)
         Dim failed = results.Any(Function(r) r.Err IsNot Nothing)
@@ -218,28 +208,16 @@ Module Program
         w.Done(&HFE, If(failed, &H2, 0), &HE0, 0)
     End Sub
 
-    ' Reads one RPC parameter value (TYPE_INFO then value) as Long, Double, String, Byte() or DBNull.
+    ' Reads one RPC parameter value (TYPE_INFO then value) of the types the project sends (int, bit, datetime,
+    ' nvarchar) as Long, String or DBNull.
     Private Function ReadValue(ByVal b As Byte(), ByRef p As Integer) As Object
         Dim t = b(p) : p += 1
         Dim len As Integer
         Select Case t
-            Case &H30, &H32 : len = 1
-            Case &H34 : len = 2
-            Case &H38, &H3A, &H3B, &H7A : len = 4
-            Case &H7F, &H3D, &H3E, &H3C : len = 8
-            Case &H26, &H68, &H6F, &H6D, &H24, &H6E
+            Case &H26, &H68, &H6F
                 p += 1 : len = b(p) : p += 1
-            Case &H6A, &H6C
-                Dim scale = b(p + 2) : p += 3 : len = b(p) : p += 1
-                If len = 0 Then Return DBNull.Value
-                Dim mag(15) As Byte
-                Array.Copy(b, p + 1, mag, 0, len - 1)
-                Dim d = New Decimal(BitConverter.ToInt32(mag, 0), BitConverter.ToInt32(mag, 4), BitConverter.ToInt32(mag, 8), b(p) = 0, scale)
-                p += len
-                Return CDbl(d)
-            Case &HE7, &HA7, &HEF, &HAF, &HA5, &HAD
-                Dim max = BitConverter.ToUInt16(b, p) : p += 2
-                If t <> &HA5 AndAlso t <> &HAD Then p += 5
+            Case &HE7
+                Dim max = BitConverter.ToUInt16(b, p) : p += 7
                 Dim data As Byte()
                 If max = &HFFFF Then
                     Dim total = BitConverter.ToInt64(b, p) : p += 8
@@ -257,56 +235,21 @@ Module Program
                     data = New Byte(len - 1) {}
                     Array.Copy(b, p, data, 0, len) : p += len
                 End If
-                If t = &HE7 OrElse t = &HEF Then Return Encoding.Unicode.GetString(data)
-                If t = &HA7 OrElse t = &HAF Then Return Encoding.GetEncoding(1252).GetString(data)
-                Return data
-            Case &H63, &H23, &H22
-                p += 4 : If t <> &H22 Then p += 5
-                len = BitConverter.ToInt32(b, p) : p += 4
-                If len = -1 Then Return DBNull.Value
-                Dim v = If(t = &H63, Encoding.Unicode.GetString(b, p, len), Encoding.GetEncoding(1252).GetString(b, p, len))
-                p += len
-                Return v
-            Case &H28
-                len = b(p) : p += 1
-            Case &H29, &H2A, &H2B
-                p += 1 : len = b(p) : p += 1
+                Return Encoding.Unicode.GetString(data)
             Case Else
                 Throw New SqlErr(8009, 16, "The incoming tabular data stream (TDS) remote procedure call (RPC) protocol stream is incorrect. Parameter has an unknown type 0x" & t.ToString("X2") & ".")
         End Select
         If len = 0 Then Return DBNull.Value
         Dim v8(7) As Byte
         Array.Copy(b, p, v8, 0, Math.Min(len, 8))
-        Dim at = p
         p += len
         Select Case t
-            Case &H26, &H30, &H34, &H38, &H7F
-                Return If(len = 1, CLng(v8(0)), If(len = 2, CLng(BitConverter.ToInt16(v8, 0)), If(len = 4, CLng(BitConverter.ToInt32(v8, 0)), BitConverter.ToInt64(v8, 0))))
-            Case &H68, &H32
+            Case &H26
+                Return CLng(BitConverter.ToInt32(v8, 0))
+            Case &H68
                 Return If(v8(0) <> 0, 1L, 0L)
-            Case &H6D, &H3E, &H3B
-                Return If(len = 4, CDbl(BitConverter.ToSingle(v8, 0)), BitConverter.ToDouble(v8, 0))
-            Case &H6E, &H3C, &H7A
-                Return If(len = 4, BitConverter.ToInt32(v8, 0), (CLng(BitConverter.ToInt32(v8, 0)) << 32) Or BitConverter.ToUInt32(v8, 4)) / 10000.0
-            Case &H24
-                Dim g(15) As Byte
-                Array.Copy(b, at, g, 0, 16)
-                Return New Guid(g).ToString
-            Case &H6F, &H3D, &H3A
-                If len = 4 Then Return DateText(New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(v8, 0)).AddMinutes(BitConverter.ToUInt16(v8, 2)))
+            Case Else
                 Return DateText(New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(v8, 0)).AddMilliseconds(Math.Round(BitConverter.ToInt32(v8, 4) * 10 / 3.0)))
-            Case Else ' date, time, datetime2, datetimeoffset
-                Dim dateAt = If(t = &H28, at, at + len - If(t = &H2B, 5, 3))
-                Dim days = b(dateAt) Or (CInt(b(dateAt + 1)) << 8) Or (CInt(b(dateAt + 2)) << 16)
-                Dim d = New DateTime(1, 1, 1).AddDays(If(t = &H29, 0, days))
-                If t <> &H28 Then
-                    Dim tl = len - If(t = &H2A, 3, If(t = &H2B, 5, 0))
-                    Dim tb(7) As Byte
-                    Array.Copy(b, at, tb, 0, tl)
-                    Dim scale = b(at - 2)
-                    d = d.AddTicks(CLng(BitConverter.ToInt64(tb, 0) * Math.Pow(10, 7 - scale)))
-                End If
-                Return DateText(d)
         End Select
     End Function
 
@@ -389,10 +332,8 @@ Public Class TokenWriter
             w.Write(0) : w.Write(CUShort(&H9)) ' user type; flags: nullable, updatable unknown
             Select Case r.Types(i)
                 Case "int" : w.Write(New Byte() {&H26, 4})
-                Case "bigint" : w.Write(New Byte() {&H26, 8})
                 Case "bit" : w.Write(New Byte() {&H68, 1})
                 Case "datetime" : w.Write(New Byte() {&H6F, 8})
-                Case "float" : w.Write(New Byte() {&H6D, 8})
                 Case Else : w.Write(CByte(&HE7)) : w.Write(CUShort(If(r.Sizes(i) < 0, &HFFFF, r.Sizes(i) * 2))) : w.Write(Collation)
             End Select
             BVar(r.Names(i))
@@ -410,8 +351,6 @@ Public Class TokenWriter
         Try
             Select Case type
                 Case "int" : If Not isNull Then Dim n = CInt(Convert.ToInt64(v)) : w.Write(CByte(4)) : w.Write(n) : Return
-                Case "bigint" : If Not isNull Then Dim n = Convert.ToInt64(v) : w.Write(CByte(8)) : w.Write(n) : Return
-                Case "float" : If Not isNull Then Dim n = Convert.ToDouble(v) : w.Write(CByte(8)) : w.Write(n) : Return
                 Case "bit"
                     If Not isNull Then
                         Dim s = v.ToString.Trim.ToLowerInvariant

@@ -1,30 +1,22 @@
-' Stands in for SQL Server's osql utility: osql [-E] [-S server] [-d database] [-b] -i script
+' Stands in for SQL Server's osql utility: osql [-E] -i script
 ' runs the script batch by batch (split on GO lines) against the SQL Server stand-in, whose port
-' it reads from the registry, and prints the row counts, results and messages as osql does.
+' it reads from the registry, and prints the row counts and messages as osql does.
 Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
 Module Osql
     Function Main(ByVal args As String()) As Integer
-        Dim script As String = Nothing, server As String = Nothing, database = "master", exitOnError = False
+        Dim script As String = Nothing, server As String
         For i = 0 To args.Length - 1
-            Select Case args(i).ToLowerInvariant
-                Case "-i" : i += 1 : script = args(i)
-                Case "-s" : i += 1 : server = args(i)
-                Case "-d" : i += 1 : database = args(i)
-                Case "-b" : exitOnError = True
-            End Select
+            If args(i).ToLowerInvariant = "-i" Then i += 1 : script = args(i)
         Next
         If script Is Nothing Then Console.Error.WriteLine("usage: osql -E -i inputfile") : Return 1
-        If server Is Nothing Then
-            Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL10.MSSQLSERVER\MSSQLServer\SuperSocketNetLib\Tcp\IPAll")
-                server = "127.0.0.1," & If(k Is Nothing, "1433", k.GetValue("TcpPort", "1433").ToString)
-            End Using
-        End If
+        Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL10.MSSQLSERVER\MSSQLServer\SuperSocketNetLib\Tcp\IPAll")
+            server = "127.0.0.1," & If(k Is Nothing, "1433", k.GetValue("TcpPort", "1433").ToString)
+        End Using
         If Not File.Exists(script) Then script = script.Replace("\", "/")
-        Dim failed = False
         Try
-            Using c As New SqlConnection("Data Source=" & server & ";Initial Catalog=" & database & ";User ID=sa;Password=sa;Pooling=false")
+            Using c As New SqlConnection("Data Source=" & server & ";Initial Catalog=master;User ID=sa;Password=sa;Pooling=false")
                 c.Open()
                 AddHandler c.InfoMessage, Sub(s, e)
                                               For Each er As SqlError In e.Errors
@@ -37,25 +29,14 @@ Module Osql
                     Try
                         Using cmd As New SqlCommand(batch, c)
                             AddHandler cmd.StatementCompleted, Sub(s, e) Console.WriteLine("(" & e.RecordCount & " row" & If(e.RecordCount = 1, "", "s") & " affected)")
-                            Using r = cmd.ExecuteReader()
-                                Do
-                                    If r.FieldCount > 0 Then
-                                        Console.WriteLine(String.Join(" ", Enumerable.Range(0, r.FieldCount).Select(Function(n) r.GetName(n))))
-                                        While r.Read()
-                                            Console.WriteLine(String.Join(" ", Enumerable.Range(0, r.FieldCount).Select(Function(n) r(n).ToString)))
-                                        End While
-                                    End If
-                                Loop While r.NextResult()
-                            End Using
+                            cmd.ExecuteNonQuery()
                         End Using
                         Console.WriteLine()
                     Catch e As SqlException
-                        failed = True
                         For Each er As SqlError In e.Errors
                             Console.WriteLine("Msg " & er.Number & ", Level " & er.Class & ", State " & er.State & ", Server " & er.Server & ", Line " & er.LineNumber)
                             Console.WriteLine(er.Message)
                         Next
-                        If exitOnError Then Return 1
                     End Try
                 Next
             End Using
