@@ -21,16 +21,7 @@ Public Class PropertyBag
     ''' <summary>False where the file can't be read, as when another program holds it open.</summary>
     Public Function AddFile(ByVal filePath As String) As Boolean
         Try
-            Using stream As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read)
-                Dim bytes(CInt(stream.Length) - 1) As Byte
-                Dim offset As Integer = 0
-                Do While offset < bytes.Length
-                    Dim count As Integer = stream.Read(bytes, offset, bytes.Length - offset)
-                    If count = 0 Then Exit Do
-                    offset += count
-                Loop
-                fileBytes = bytes
-            End Using
+            fileBytes = File.ReadAllBytes(filePath)
             fileName = Path.GetFileName(filePath)
             Return True
         Catch ex As IOException

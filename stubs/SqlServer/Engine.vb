@@ -337,9 +337,7 @@ Public Class Session
             Exit For
         Next
         Dim l As New List(Of Tok) From {toks(0), New Tok("B"c, "[" & target & "]"), toks(setI)}
-        For i = setI + 1 To fromI - 1
-            l.Add(toks(i))
-        Next
+        l.AddRange(toks.GetRange(setI + 1, fromI - setI - 1))
         l.AddRange({New Tok("I"c, "WHERE"), New Tok("I"c, "rowid"), New Tok("I"c, "IN"), New Tok("O"c, "("), New Tok("I"c, "SELECT"), New Tok("B"c, "[" & tAlias & "]"), New Tok("O"c, "."), New Tok("I"c, "rowid"), toks(fromI)})
         l.AddRange(toks.Skip(fromI + 1))
         l.Add(New Tok("O"c, ")"))
@@ -366,13 +364,7 @@ Public Class Session
             If n = 0 OrElse it(n - 1).Text = "*" Then Return Nothing
             Dim last = it(n - 1)
             Dim isRef = Enumerable.Range(0, n).All(Function(k) If(k Mod 2 = 0, it(k).IsName, it(k).Text = ".")) AndAlso n Mod 2 = 1
-            If n >= 3 AndAlso it(n - 2).K("AS") Then
-                names.Add(last.Name)
-            ElseIf isRef Then
-                names.Add(last.Name)
-            Else
-                names.Add("")
-            End If
+            names.Add(If(isRef OrElse (n >= 3 AndAlso it(n - 2).K("AS")), last.Name, ""))
         Next
         Return names
     End Function
