@@ -1,7 +1,7 @@
 Imports InfoPathHelperSettings
 Imports System.Xml.Serialization
 
-Module ClientFunctions
+Public Module ClientFunctions
 
     'Declarations
 

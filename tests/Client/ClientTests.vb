@@ -387,6 +387,30 @@ Public Class ClientTests
         Assert.Empty(dialogs.Messages)
     End Sub
 
+    ' 007 as a library's caller joins it. 008 holds classes of the same full names, so 007 is loaded from its own
+    ' build output and reached only through the types it exports.
+    <Fact>
+    Public Sub LibraryCallerGivesTheFormsItsClientAndTheyListTheJobs()
+        Audit(31, 1, 3)
+        Audit(31, 2, 1)
+        Dim library As String = Path.Combine(TestServers.PartFolder("007_WindowsApplication1"), "src", "bin", "Debug", "net48", "007_WindowsApplication1.dll")
+        Dim exported As Type() = Assembly.LoadFrom(library).GetExportedTypes
+        Dim part As Func(Of String, Type) = Function(name) exported.Single(Function(t) t.FullName = "WindowsApplication1." & name)
+        Dim client As Object = Activator.CreateInstance(part("com.synovio.portal.Jobs"))
+        client.Url = site & "/_Layouts/InfoPathHelper/Jobs.asmx"
+        part("ClientFunctions").GetField("WSJobs").SetValue(Nothing, client)
+
+        Dim history As Form = Activator.CreateInstance(part("FormAuditHistory"))
+        history.Show()
+        Dim job As ListViewItem = CType(history.Controls("listViewActions"), ListView).Items.Cast(Of ListViewItem).Single
+        Assert.Equal({"31", "31", "Job31.xsn", "alice", "PC1"}, job.SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(5).Select(Function(s) s.Text))
+        Assert.Equal({System.Drawing.Color.LightGreen, System.Drawing.Color.Magenta}, {job.SubItems(7).BackColor, job.SubItems(8).BackColor})
+        Dim details As Object = Activator.CreateInstance(part("FormJobDetails"))
+        details.JobID = 31
+        details.Show()
+        Assert.Equal({"Job31.xsn", "alice", "2"}, {details.Controls("txtFilename").Text, details.Controls("txtUser").Text, CType(details.Controls("JobListView"), ListView).Items.Count.ToString})
+    End Sub
+
     <Fact>
     Public Sub MonitorFolderSetsTheFormsPathAndQuitSavesIt()
         Dim other As String = Path.Combine(forms, "other")
