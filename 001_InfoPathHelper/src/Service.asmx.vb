@@ -38,8 +38,9 @@ Public Class Jobs
         ' Use the ServerSettings File
         mySettings.LoadServerSettings()
 
-        ' Settings are reloaded on every call before the connection string is read.
-        HelloWorld = mySettings.Server.DBConnection
+        ' Settings are reloaded on every call, so later calls use the saved ones. The
+        ' connection string may hold a password, so it is not what a caller gets back.
+        HelloWorld = "Hello World"
     End Function
 
     <WebMethod()> _
@@ -127,9 +128,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "Contact")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "Contact")
+                mycon.Close()
+            End Using
 
             ' A query with no rows still returns dataset XML, so callers can tell an empty
             ' result from the "" returned on error.
@@ -160,9 +163,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "AuditUsers")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "AuditUsers")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -190,9 +195,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "AuditComputer")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "AuditComputer")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -220,9 +227,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "AuditJobTypes")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "AuditJobTypes")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -276,9 +285,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "AuditRecords")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "AuditRecords")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -308,9 +319,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "AuditRecords")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "AuditRecords")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -341,9 +354,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "CurrentJobs")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "CurrentJobs")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -371,9 +386,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "JobTypes")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "JobTypes")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.GetXml)
 
@@ -405,9 +422,11 @@ Public Class Jobs
             dataadapter = New SqlDataAdapter(selectcmd)
             jobdataset = New DataSet()
 
-            mycon.Open()
-            dataadapter.Fill(jobdataset, "Maximum")
-            mycon.Close()
+            Using mycon
+                mycon.Open()
+                dataadapter.Fill(jobdataset, "Maximum")
+                mycon.Close()
+            End Using
 
             Return (jobdataset.Tables(0).Rows(0).Item(0))
 

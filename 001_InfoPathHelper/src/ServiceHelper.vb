@@ -31,15 +31,19 @@ Module ServiceHelper
         Dim objXML As New Xml.XmlDocument
         Dim thisElement As Xml.XmlNode
         Dim lastName As String = ""
-        objXML.LoadXml(GetLatestJobs())
+        Dim latestJobs As String = GetLatestJobs()
+        ' GetLatestJobs gives "" when the query fails, so there is nothing to compare.
+        If latestJobs = "" Then Return ""
+        objXML.LoadXml(latestJobs)
         If objXML.SelectNodes("//Contact").Count > 0 Then
-            For Each thisElement In objXML.ChildNodes
-                If Not lastName = thisElement.LastChild("name").LastChild.Value Then
-                    lastName = thisElement.LastChild("name").LastChild.Value
+            For Each thisElement In objXML.DocumentElement.ChildNodes
+                If Not lastName = thisElement("name").LastChild.Value Then
+                    lastName = thisElement("name").LastChild.Value
                 End If
                 ' Matches every Contact row with this name and Filename, so a count above one
-                ' means duplicates exist.
-                Dim duplicates As Xml.XmlNodeList = objXML.SelectNodes("//Contact[name = '" & lastName & "' and Filename ='" & thisElement.LastChild("Filename").LastChild.Value & "']")
+                ' means duplicates exist. Each value is split at its apostrophes into concat()
+                ' parts, as an XPath literal can't hold the quote that delimits it.
+                Dim duplicates As Xml.XmlNodeList = objXML.SelectNodes("//Contact[name = concat('" & lastName.Replace("'", "', ""'"", '") & "', '') and Filename = concat('" & thisElement("Filename").LastChild.Value.Replace("'", "', ""'"", '") & "', '')]")
                 If duplicates.Count > 1 Then
                     ' Item(0) is the first match in query order. Rows are sorted by name and then
                     ' CurrentAction descending, so of two matching jobs at steps 3 and 1, the one
@@ -78,11 +82,13 @@ Module ServiceHelper
             myCommand = New SqlCommand(strSQL, myConnection)
             myDA = New SqlDataAdapter(myCommand)
             myDS = New DataSet
-            myConnection.Open()
-            ' The table name "Contact" becomes the row element name that CheckForDuplicates
-            ' selects.
-            myDA.Fill(myDS, "Contact")
-            myConnection.Close()
+            Using myConnection
+                myConnection.Open()
+                ' The table name "Contact" becomes the row element name that CheckForDuplicates
+                ' selects.
+                myDA.Fill(myDS, "Contact")
+                myConnection.Close()
+            End Using
             Return myDS.GetXml
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Web Service", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, EventLogEntryType.Error, 6276)
@@ -110,9 +116,11 @@ Module ServiceHelper
             myCommand.Parameters.AddWithValue("@JobID", JobID)
             myDA = New SqlDataAdapter(myCommand)
 
-            myConnection.Open()
-            result = myCommand.ExecuteNonQuery
-            myConnection.Close()
+            Using myConnection
+                myConnection.Open()
+                result = myCommand.ExecuteNonQuery
+                myConnection.Close()
+            End Using
             ' True only when exactly one row was removed. An unknown ID gives 0 and False.
             Return CBool(result = 1)
         Catch ex As Exception

@@ -32,23 +32,23 @@ Module Module1
 
         If xmlDoc.SelectNodes("//Contact").Count = 0 Then Return
 
-        For Each ContactNode In xmlDoc.ChildNodes
+        For Each ContactNode In xmlDoc.DocumentElement.ChildNodes
             'If the contact that requested this op is already 
             ' ... being serviced then lets move on
-            If (strLastContact <> ContactNode.Item("Contact").Item("name").InnerXml) Then
-                strLastContact = ContactNode.Item("Contact").Item("name").InnerXml
+            If (strLastContact <> ContactNode.Item("name").InnerXml) Then
+                strLastContact = ContactNode.Item("name").InnerXml
                 currentJobList = xmlDoc.SelectNodes("//Contact[(name=""" & strLastContact & """ and Locked=""false"")]")
                 If currentJobList.Count <= 0 Then Continue For
 
                 Dim i As Integer
                 Dim JobID As Integer
-                Dim started As Boolean
+                Dim started As Boolean = False
                 JobID = currentJobList.Item(0).ChildNodes(1).InnerText
 
                 i = 0
                 While (Not (i >= (currentJobList.Count)) And started = False)
                     'NOTE The job ID should change...
-                    If (currentJobList.Item(i).ChildNodes(7).InnerText = "false" Or _
+                    If (currentJobList.Item(i).Item("GateKeeper").InnerText = "false" Or _
                        JobID <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
                         ProcessThis(currentJobList(i), strLastContact)
                         started = True
@@ -72,16 +72,17 @@ Module Module1
         Dim LogFileContents As String
         Dim Notification As enumNotifcationLevel
 
-        ID = xmlCurrentJob.ChildNodes(10).InnerText
-        FormName = xmlCurrentJob.ChildNodes(0).InnerText
-        JobID = xmlCurrentJob.ChildNodes(9).InnerText
-        CurrentAction = xmlCurrentJob.ChildNodes(1).InnerText
-        actionname = xmlCurrentJob.ChildNodes(12).InnerText
-        JobStatus = xmlCurrentJob.ChildNodes(2).InnerText
-        Source = xmlCurrentJob.ChildNodes(4).InnerText
-        filename = xmlCurrentJob.ChildNodes(5).InnerText
-        commandline = xmlCurrentJob.ChildNodes(8).InnerText
-        Server = xmlCurrentJob.ChildNodes(6).InnerText
+        ' Read by name, as the dataset XML leaves out the columns that are NULL.
+        ID = xmlCurrentJob.Item("ID").InnerText
+        FormName = xmlCurrentJob.Item("name").InnerText
+        JobID = xmlCurrentJob.Item("JobID").InnerText
+        CurrentAction = xmlCurrentJob.Item("CurrentAction").InnerText
+        actionname = xmlCurrentJob.Item("ActionName").InnerText
+        JobStatus = If(xmlCurrentJob.Item("Status")?.InnerText, "")
+        Source = If(xmlCurrentJob.Item("Source")?.InnerText, "")
+        filename = If(xmlCurrentJob.Item("Filename")?.InnerText, "")
+        commandline = xmlCurrentJob.Item("CommandLine").InnerText
+        Server = If(xmlCurrentJob.Item("Server")?.InnerText, "")
 
         Dim BinFolder As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN"
         Dim SiteURL As String = "http://portal.intranet.example/"
@@ -149,10 +150,10 @@ Module Module1
         retVal = tr.ReadToEnd()
         tr.Close()
 
-        If (retVal.ToUpper.IndexOf("WARNING") >= 0) Then
-            NotificationLevel = enumNotifcationLevel.Warnings
-        ElseIf (retVal.ToUpper.IndexOf("ERROR") >= 0) Then
+        If (retVal.ToUpper.IndexOf("ERROR") >= 0) Then
             NotificationLevel = enumNotifcationLevel.Errors
+        ElseIf (retVal.ToUpper.IndexOf("WARNING") >= 0) Then
+            NotificationLevel = enumNotifcationLevel.Warnings
         Else
             NotificationLevel = enumNotifcationLevel.All
         End If
@@ -174,9 +175,11 @@ Module Module1
         adapter = New SqlDataAdapter(command)
         ds = New DataSet()
 
-        connection.Open()
-        adapter.Fill(ds, "Contact")
-        connection.Close()
+        Using connection
+            connection.Open()
+            adapter.Fill(ds, "Contact")
+            connection.Close()
+        End Using
 
         Return ds
     End Function
@@ -196,9 +199,11 @@ Module Module1
         adapter = New SqlDataAdapter(command)
         ds = New DataSet()
 
-        connection.Open()
-        adapter.Fill(ds, "Maximum")
-        connection.Close()
+        Using connection
+            connection.Open()
+            adapter.Fill(ds, "Maximum")
+            connection.Close()
+        End Using
 
         Return ds.Tables(0).Rows(0).Item(0)
     End Function
@@ -217,9 +222,11 @@ Module Module1
         command.Parameters.AddWithValue("@Status", Status)
         adapter = New SqlDataAdapter(command)
 
-        connection.Open()
-        rows = command.ExecuteNonQuery
-        connection.Close()
+        Using connection
+            connection.Open()
+            rows = command.ExecuteNonQuery
+            connection.Close()
+        End Using
 
         Return (rows = 1)
     End Function
@@ -239,9 +246,11 @@ Module Module1
         command.Parameters.AddWithValue("@JobType", currentJobType)
         adapter = New SqlDataAdapter(command)
 
-        connection.Open()
-        rows = command.ExecuteNonQuery
-        connection.Close()
+        Using connection
+            connection.Open()
+            rows = command.ExecuteNonQuery
+            connection.Close()
+        End Using
 
         Return rows
     End Function
@@ -260,9 +269,11 @@ Module Module1
         command = New SqlCommand(sSQL, connection)
         adapter = New SqlDataAdapter(command)
 
-        connection.Open()
-        rows = command.ExecuteNonQuery
-        connection.Close()
+        Using connection
+            connection.Open()
+            rows = command.ExecuteNonQuery
+            connection.Close()
+        End Using
 
         Return (rows = 1)
 
@@ -298,12 +309,12 @@ Module Module1
             command = New SqlCommand(sSQL, connection)
             command.Parameters.AddWithValue("@JobTypeName", JobTypeName)
             command.Parameters.AddWithValue("@ActionName", ActionName)
-            command.Parameters.AddWithValue("@Status", Status.Replace("'", "&quot;"))
+            command.Parameters.AddWithValue("@Status", Status)
             command.Parameters.AddWithValue("@Source", Source)
             command.Parameters.AddWithValue("@Filename", Filename)
             command.Parameters.AddWithValue("@Server", Server)
             command.Parameters.AddWithValue("@CommandLine", CommandLine)
-            command.Parameters.AddWithValue("@ActionResults", Results.Replace("'", "&quot;"))
+            command.Parameters.AddWithValue("@ActionResults", Results)
             adapter = New SqlDataAdapter(command)
 
             connection.Open()
@@ -312,7 +323,7 @@ Module Module1
         Catch ex As Exception
             Debug.Print(ex.Message)
             rows = -1
-            Return (rows)
+            Return (rows = 1)
         Finally
             connection.Close()
         End Try
@@ -333,9 +344,11 @@ Module Module1
         adapter = New SqlDataAdapter(command)
         ds = New DataSet()
 
-        connection.Open()
-        adapter.Fill(ds, "Contact")
-        connection.Close()
+        Using connection
+            connection.Open()
+            adapter.Fill(ds, "Contact")
+            connection.Close()
+        End Using
 
         Return ds.GetXml()
     End Function
@@ -354,9 +367,11 @@ Module Module1
         command = New SqlCommand(sSQL, connection)
         adapter = New SqlDataAdapter(command)
 
-        connection.Open()
-        rows = command.ExecuteNonQuery
-        connection.Close()
+        Using connection
+            connection.Open()
+            rows = command.ExecuteNonQuery
+            connection.Close()
+        End Using
 
         Return (rows = 1)
     End Function

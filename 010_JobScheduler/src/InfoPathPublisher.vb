@@ -73,11 +73,12 @@ Public Class InfoPathPublisher
             SharePointBINPath = mySettings.Server.SharePointBINDirectory
             FormCategory = mySettings.Server.FormGroup
             System.Diagnostics.EventLog.WriteEntry("InfoPath Publisher Job Scheduler", "Service Started: " & tickCount.ToString, EventLogEntryType.Information, 6275)
-            ' The timer starts only after settings load. If loading throws, the service stays
-            ' running but never checks for jobs. The first check comes 2000 ms later.
+            ' The timer starts only after settings load. If loading throws, the error is logged
+            ' and the start fails. The first check comes 2000 ms later.
             CheckForJobs.Enabled = True
         Catch ex As Exception
             System.Diagnostics.EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, EventLogEntryType.Error, 6276)
+            Throw
         End Try
     End Sub
 

@@ -20,11 +20,13 @@ Module Module1
         Dim intJobIndex As Integer
         Dim currentJobType As String = ""
         allJobs = GetLatestJobs()
+        ' GetLatestJobs gives "" when the query fails.
+        If allJobs = "" Then Exit Sub
         xmlJobs.LoadXml(allJobs)
         If xmlJobs.SelectNodes("//Contact").Count = 0 Then Exit Sub
-        For Each xmlCurrentJobType In xmlJobs.ChildNodes
-            If currentJobType <> xmlCurrentJobType("Contact")("name").InnerXml Then
-                currentJobType = xmlCurrentJobType("Contact")("name").InnerXml
+        For Each xmlCurrentJobType In xmlJobs.DocumentElement.ChildNodes
+            If currentJobType <> xmlCurrentJobType("name").InnerXml Then
+                currentJobType = xmlCurrentJobType("name").InnerXml
                 xmlJobIDList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
                 If xmlJobIDList.Count > 0 Then
                     'Says which job we last checked
@@ -32,11 +34,11 @@ Module Module1
                     'Says where the last action processed in that job..
                     'So, we need to remember which job and which action so we can mark it as processed.
                     Dim lastAction As Integer
-                    Dim jobHandledAlready As Boolean
+                    Dim jobHandledAlready As Boolean = False
                     lastAction = CInt(xmlJobIDList.Item(0).ChildNodes(1).InnerText)
                     'Loop Through all the jobs in this jobtype until we find one to Process
                     Do While (intJobIndex < xmlJobIDList.Count) And Not jobHandledAlready
-                        If xmlJobIDList.Item(intJobIndex).ChildNodes(7).InnerText = "false" Or lastAction <> xmlJobIDList.Item(intJobIndex).ChildNodes(1).InnerText Then
+                        If xmlJobIDList.Item(intJobIndex)("GateKeeper").InnerText = "false" Or lastAction <> xmlJobIDList.Item(intJobIndex).ChildNodes(1).InnerText Then
                             'Job Wasn't marked as running then process it for the next step
                             'Or since we checked the other time another service mucked with it and changed the Action No
                             Call ProcessThis(xmlJobIDList(intJobIndex), currentJobType)
@@ -57,17 +59,18 @@ Module Module1
         Dim strBat, strCommand As String
         Dim NotificationLevel As enumNotifcationLevel
         Dim runResult As Integer
-        Dim jobTypeID As Integer = CInt(xmlCurrentJob.ChildNodes(10).InnerText)
-        Dim jobTypeName As String = xmlCurrentJob.ChildNodes(0).InnerText
-        Dim jobID As Integer = CInt(xmlCurrentJob.ChildNodes(9).InnerText)
-        Dim actionID As Integer = CInt(xmlCurrentJob.ChildNodes(1).InnerText)
-        Dim actionName As String = xmlCurrentJob.ChildNodes(12).InnerText
+        ' Columns are read by name, as the dataset XML leaves out those that are NULL.
+        Dim jobTypeID As Integer = CInt(xmlCurrentJob("ID").InnerText)
+        Dim jobTypeName As String = xmlCurrentJob("name").InnerText
+        Dim jobID As Integer = CInt(xmlCurrentJob("JobID").InnerText)
+        Dim actionID As Integer = CInt(xmlCurrentJob("CurrentAction").InnerText)
+        Dim actionName As String = xmlCurrentJob("ActionName").InnerText
 
-        Dim jobSource As String = xmlCurrentJob.ChildNodes(2).InnerText
-        Dim jobServer As String = xmlCurrentJob.ChildNodes(4).InnerText
-        Dim jobFileName As String = xmlCurrentJob.ChildNodes(5).InnerText
-        Dim subActionCommandLine As String = xmlCurrentJob.ChildNodes(8).InnerText
-        Dim jobFilter As String = xmlCurrentJob.ChildNodes(6).InnerText
+        Dim jobSource As String = If(xmlCurrentJob("Status")?.InnerText, "")
+        Dim jobServer As String = If(xmlCurrentJob("Source")?.InnerText, "")
+        Dim jobFileName As String = If(xmlCurrentJob("Filename")?.InnerText, "")
+        Dim subActionCommandLine As String = xmlCurrentJob("CommandLine").InnerText
+        Dim jobFilter As String = If(xmlCurrentJob("Server")?.InnerText, "")
         Dim results As String = ""
 
         ' substitute appropriate values from settings file (eventually configuration)
@@ -152,9 +155,11 @@ Module Module1
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
             Dim cnData As New DataSet()
-            objConnection.Open()
-            dbAdapter.Fill(cnData, "Contact")
-            objConnection.Close()
+            Using objConnection
+                objConnection.Open()
+                dbAdapter.Fill(cnData, "Contact")
+                objConnection.Close()
+            End Using
 
             Return cnData
         Catch ex As Exception
@@ -172,9 +177,11 @@ Module Module1
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
             Dim cnData As New DataSet()
-            objConnection.Open()
-            dbAdapter.Fill(cnData, "Maximum")
-            objConnection.Close()
+            Using objConnection
+                objConnection.Open()
+                dbAdapter.Fill(cnData, "Maximum")
+                objConnection.Close()
+            End Using
 
             Return CInt(cnData.Tables(0).Rows(0).Item(0))
         Catch ex As Exception
@@ -192,9 +199,11 @@ Module Module1
             dbCommand.Parameters.AddWithValue("@Status", If(Status, String.Empty))
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
             Dim rowsAffected As Integer
-            db.Open()
-            rowsAffected = dbCommand.ExecuteNonQuery
-            db.Close()
+            Using db
+                db.Open()
+                rowsAffected = dbCommand.ExecuteNonQuery
+                db.Close()
+            End Using
             Return (rowsAffected = 1)
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
@@ -211,9 +220,11 @@ Module Module1
             dbCommand.Parameters.AddWithValue("@JobType", If(currentJobType, String.Empty))
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
             Dim rowsAffected As Integer
-            db.Open()
-            rowsAffected = dbCommand.ExecuteNonQuery
-            db.Close()
+            Using db
+                db.Open()
+                rowsAffected = dbCommand.ExecuteNonQuery
+                db.Close()
+            End Using
             Return (rowsAffected <> 0)
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
@@ -228,9 +239,11 @@ Module Module1
             Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
             Dim rowsAffected As Integer
-            db.Open()
-            rowsAffected = dbCommand.ExecuteNonQuery
-            db.Close()
+            Using db
+                db.Open()
+                rowsAffected = dbCommand.ExecuteNonQuery
+                db.Close()
+            End Using
             Return (rowsAffected = 1)
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
@@ -245,8 +258,8 @@ Module Module1
         Dim sqlQuery As String = "Insert Into Audit (JobTypeID, JobTypeName, JobID, ActionID, ActionName, DateTime, Status, Source, Filename, Server, CommandLine, ActionResults, Notification) " & _
                 "values (" & JobTypeID.ToString & ", @JobTypeName, " & JobID.ToString & "," & ActionID.ToString & ", @ActionName, '" & Format(Now, "yyyy-MMM-dd HH:mm:ss") & "', @Status, " _
                 & "@Source, @Filename, @Server, @CommandLine, @ActionResults, " & Val(Notification).ToString & ")"
-        Dim statusText As String = Status.Replace("'", "&quot;")
-        Dim resultsText As String = Results.Replace("'", "&quot;")
+        Dim statusText As String = Status
+        Dim resultsText As String = Results
 
         Try
             Dim sqlCommand As New SqlClient.SqlCommand(sqlQuery, db)
@@ -266,7 +279,7 @@ Module Module1
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & ex.StackTrace, _
         EventLogEntryType.Error, 6276)
             rowsAffected = -1
-            Return (rowsAffected <> 0)
+            Return (rowsAffected = 1)
         Finally
             db.Close()
         End Try
@@ -284,11 +297,13 @@ Module Module1
 
             'create dataset and fill with schema and data
             Dim dataset As New DataSet()
-            db.Open()
+            Using db
+                db.Open()
 
 
-            dtAdapter.Fill(dataset, "Contact")
-            db.Close()
+                dtAdapter.Fill(dataset, "Contact")
+                db.Close()
+            End Using
             Return dataset.GetXml
 
         Catch ex As Exception
@@ -304,9 +319,11 @@ Module Module1
             Dim dbCommand As New SqlClient.SqlCommand(strSQL, db)
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
             Dim rowsAffected As Integer
-            db.Open()
-            rowsAffected = dbCommand.ExecuteNonQuery
-            db.Close()
+            Using db
+                db.Open()
+                rowsAffected = dbCommand.ExecuteNonQuery
+                db.Close()
+            End Using
             Return (rowsAffected = 1)
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _

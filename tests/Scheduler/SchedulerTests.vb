@@ -51,6 +51,18 @@ Public Class SchedulerTests
         Return TestServers.Query("Select ActionID, Status, Notification, ActionResults From Audit Order By ID")
     End Function
 
+    ' A second job type of one step, with a job queued without Source or Server. Returns the job type's ID.
+    Private Shared Function AddTimerJobType() As Integer
+        Dim typeID As Integer = CInt(TestServers.Query("Insert Into JobTypes (Name, Server, ServerConcurrency, FarmConcurrency, DeleteDuplicates) values ('Run Timer Jobs', NULL, 0, 0, 0) Select ID From JobTypes Where ID = SCOPE_IDENTITY()").Rows(0)(0))
+        TestServers.Query("Insert Into SubActions (JobTypeID, RunOrder, Name, GateKeeper, CommandLine) values (@p0, 1, 'Run Timer Jobs', 0, '""%BIN%\stsadm.exe"" -o execadmsvcjobs')", typeID)
+        TestServers.Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (@p0, 1, 'New Job', 0, NULL, 'Timer.xsn', NULL, @p1)", typeID, Now)
+        Return typeID
+    End Function
+
+    Private Shared Sub DeleteJobType(ByVal typeID As Integer)
+        TestServers.Query("Delete From SubActions Where JobTypeID = @p0 Delete From JobTypes Where ID = @p0", typeID)
+    End Sub
+
     <Fact>
     Public Sub QueuedJobRunsEveryStepOnePerCheckUntilDeleted()
         Dim template As String = "Expenses-" & Guid.NewGuid.ToString("N") & ".xsn"
@@ -69,6 +81,18 @@ Public Class SchedulerTests
             Assert.Equal({"category=Forms", "activated=http://localhost/"}, File.ReadAllLines(installed & ".properties"))
         Finally
             File.Delete(installed) : File.Delete(installed & ".properties")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OneCheckRunsAJobOfEachJobType()
+        AddJob("Leave.xsn")
+        Dim typeID As Integer = AddTimerJobType()
+        Try
+            Scheduler.CheckJobStatus()
+            Assert.Equal({"1 Successfully Run SubAction", "1 Job Completed Successfully"}, Audit().Rows.Cast(Of DataRow).Select(Function(r) r("ActionID") & " " & r("Status")))
+        Finally
+            DeleteJobType(typeID)
         End Try
     End Sub
 
@@ -114,13 +138,20 @@ Public Class SchedulerTests
     <Fact>
     Public Sub TesterRunsTheCurrentStepOfAQueuedJob()
         Dim jobID As Integer = AddJob("Leave.xsn")
-        Tester.Main()
-        Dim row As DataRow = Audit().Rows.Cast(Of DataRow).Single
-        Assert.Equal(1, CInt(row("ActionID")))
-        Assert.Equal("Successfully Run SubAction", row("Status"))
-        Dim job As DataRow = TestServers.Query("Select CurrentAction, Locked From Jobs Where ID = @p0", jobID).Rows(0)
-        Assert.Equal(2, CInt(job("CurrentAction")))
-        Assert.False(CBool(job("Locked")))
+        Dim typeID As Integer = AddTimerJobType()
+        Try
+            Tester.Main()
+            Dim rows As DataRow() = Audit().Rows.Cast(Of DataRow).ToArray
+            Assert.Equal(2, rows.Length)
+            Assert.Equal(1, CInt(rows(0)("ActionID")))
+            Assert.Equal("Successfully Run SubAction", rows(0)("Status"))
+            Assert.Equal("Job Completed Successfully", rows(1)("Status"))
+            Dim job As DataRow = TestServers.Query("Select CurrentAction, Locked From Jobs Where ID = @p0", jobID).Rows(0)
+            Assert.Equal(2, CInt(job("CurrentAction")))
+            Assert.False(CBool(job("Locked")))
+        Finally
+            DeleteJobType(typeID)
+        End Try
     End Sub
 
     <Fact>

@@ -33,19 +33,21 @@ Public Class JobsTests
     End Function
 
     <Fact>
-    Public Sub HelloWorldReloadsTheSettingsAndReturnsTheConnectionString()
+    Public Sub HelloWorldReloadsTheSettingsAndKeepsTheConnectionStringToItself()
         Dim jobs As New Jobs
         Dim settings As New AppSettings
         settings.LoadServerSettings()
-        settings.Server.DBConnection = "Data Source=elsewhere"
+        settings.Server.DBConnection = "Data Source=127.0.0.1,1;Connect Timeout=1"
         settings.SaveServerSettings()
         Try
-            Assert.Equal("Data Source=elsewhere", jobs.HelloWorld())
+            Assert.Equal("Hello World", jobs.HelloWorld())
+            Assert.Equal("", jobs.GetJobsTypes())
         Finally
             settings.Server.DBConnection = TestServers.ConnectionString
             settings.SaveServerSettings()
         End Try
-        Assert.Equal(TestServers.ConnectionString, jobs.HelloWorld())
+        Assert.Equal("Hello World", jobs.HelloWorld())
+        Assert.NotEqual("", jobs.GetJobsTypes())
     End Sub
 
     <Fact>
@@ -71,6 +73,17 @@ Public Class JobsTests
         Dim second As Integer = jobs.AddJob(1, Bag("Expenses.xsn"), duplicate)
         Assert.Equal({first.ToString}, Values(duplicate, "JobID"))
         Assert.Equal({other, second}, TestServers.Query("Select ID From Jobs Order By ID").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray)
+
+        Dim named As Integer = jobs.AddJob(1, Bag("Bob's.xsn"), duplicate)
+        jobs.AddJob(1, Bag("Bob's.xsn"), duplicate)
+        Assert.Equal({named.ToString}, Values(duplicate, "JobID"))
+
+        ' A pair at later steps sorts first, so the newly queued job is not part of it.
+        For Each stepNo As Integer In {3, 2}
+            TestServers.Query("Insert Into Jobs (JobTypeID, CurrentAction, Status, Locked, Source, Filename, Server, Started) values (1, @p0, 'Processing', 0, 'alice', 'Old.xsn', 'PC1', @p1)", stepNo, Now)
+        Next
+        jobs.AddJob(1, Bag("Travel.xsn"), duplicate)
+        Assert.Equal({"3"}, Values(duplicate, "CurrentAction"))
     End Sub
 
     <Fact>

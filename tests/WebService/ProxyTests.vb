@@ -12,7 +12,7 @@ Public Class ProxyTests
 
     <Fact>
     Public Sub BlockingCallAnswersFromTheService()
-        Assert.Equal(TestServers.ConnectionString, NewProxy().HelloWorld())
+        Assert.Equal("Hello World", NewProxy().HelloWorld())
     End Sub
 
     <Fact>
@@ -30,6 +30,6 @@ Public Class ProxyTests
         Assert.True(completed.WaitOne(60000))
         Assert.Null(answer.Error)
         Assert.Equal("state", answer.UserState)
-        Assert.Equal(TestServers.ConnectionString, answer.Result)
+        Assert.Equal("Hello World", answer.Result)
     End Sub
 End Class
