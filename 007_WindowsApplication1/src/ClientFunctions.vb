@@ -45,9 +45,9 @@ Public Module ClientFunctions
             ' A name with no dot is compared whole, and the match ignores case.
             If entry.Substring(entry.LastIndexOf(".") + 1).ToLower = "xsn" Then
                 FileDate = System.IO.File.GetLastWriteTime(entry)
-                ' The key is the write time to the second, so two templates saved in the same
-                ' second make Add throw ArgumentException.
-                collectionFiles.Add(Format(FileDate, "yyyy-MMM-dd HH:mm:ss"), entry)
+                ' The key is the write time to the second, month as a number, then the path, so
+                ' templates list oldest first and two saved in the same second are both kept.
+                collectionFiles.Add(Format(FileDate, "yyyy-MM-dd HH:mm:ss") & entry, entry)
             End If
         Next
 

@@ -55,7 +55,7 @@ Public Class FormAuditHistory
         Me.listViewActions.Sorting = SortOrder.Ascending
 
         'loads the default criteria
-        LoadView(Me.comboUsers.SelectedText, Me.comboClients.SelectedText, Me.comboJobType.SelectedText)
+        LoadView(Me.comboUsers.Text, Me.comboClients.Text, Me.comboJobType.Text)
 
 
     End Sub
@@ -102,13 +102,15 @@ Public Class FormAuditHistory
             listViewActions.Items.Clear()
 
             'sets up small icons with the listview to show notification levels
-            ImageList = New ImageList
-            ' The order of these images sets the icon indexes used below: 0 Error, 1 Warning, 2
-            ' Information. A missing file throws and ends in the False return.
-            ImageList.Images.Add(Image.FromFile("Error.gif"))
-            ImageList.Images.Add(Image.FromFile("Warning.bmp"))
-            ImageList.Images.Add(Image.FromFile("Information.jpg"))
-            listViewActions.SmallImageList = ImageList
+            If listViewActions.SmallImageList Is Nothing Then
+                ImageList = New ImageList
+                ' The order of these images sets the icon indexes used below: 0 Error, 1 Warning,
+                ' 2 Information. A missing file throws and ends in the False return.
+                ImageList.Images.Add(Image.FromFile("Error.gif"))
+                ImageList.Images.Add(Image.FromFile("Warning.bmp"))
+                ImageList.Images.Add(Image.FromFile("Information.jpg"))
+                listViewActions.SmallImageList = ImageList
+            End If
 
             'read through the xml document to setup and get each node of jobs in the audit
             For intJobCount = 0 To xmlDoc.LastChild.ChildNodes.Count - 1
@@ -167,9 +169,9 @@ Public Class FormAuditHistory
                         'gets the end time and calcuates the duration
                         timeEnd = CDate(colxmlNode(colxmlNode.Count - 1)("DateTime").LastChild.Value)
                         timeSpan = timeEnd - timeStart
-                        ' Only the Minutes and Seconds parts are shown, so 1 h 2 min 5 s displays
-                        ' as "2:05".
-                        itm.SubItems.Add(Format(timeSpan.Minutes, "") + ":" + Format(timeSpan.Seconds, "00"))
+                        ' The whole minutes and the Seconds part are shown, so 1 h 2 min 5 s
+                        ' displays as "62:05".
+                        itm.SubItems.Add(Format(Int(timeSpan.TotalMinutes), "") + ":" + Format(timeSpan.Seconds, "00"))
 
                     End If
 

@@ -9,9 +9,8 @@ Public Class FormConfigureClient
 
     Private Sub Configure_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Both fields now refer to the same list object, so adds, edits and deletes reach the
-        ' caller's list as they happen.
-        myServers = thisServers
+        ' Changes go to a copy, which reaches the caller only when OK hands it back.
+        myServers = New List(Of WebServers)(thisServers)
 
         ReloadListBox()
     End Sub
@@ -30,6 +29,7 @@ Public Class FormConfigureClient
             myServers.Add(newForm.ThisServer)
             ReloadListBox()
         End If
+        newForm.Dispose()
 
     End Sub
 
@@ -56,6 +56,7 @@ Public Class FormConfigureClient
 
             ' The dialog is modal, so the selection still points at the entry being edited.
             myServers(ServersListBox.SelectedIndex) = newForm.ThisServer
+            newForm.Dispose()
             ReloadListBox()
 
         End If

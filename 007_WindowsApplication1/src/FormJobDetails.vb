@@ -14,15 +14,18 @@ Public Class FormJobDetails
     End Sub
 
     Private Sub PopulateForm()
-        Dim ImageList As New ImageList
+        Dim ImageList As ImageList
         Dim SubItem As ListViewItem
         Dim i As Integer
 
-        ' The Add order sets the image indices: Error 0, Warning 1, Information 2.
-        ImageList.Images.Add(Image.FromFile("Error.gif"))
-        ImageList.Images.Add(Image.FromFile("Warning.bmp"))
-        ImageList.Images.Add(Image.FromFile("Information.jpg"))
-        JobListView.SmallImageList = ImageList
+        If JobListView.SmallImageList Is Nothing Then
+            ImageList = New ImageList
+            ' The Add order sets the image indices: Error 0, Warning 1, Information 2.
+            ImageList.Images.Add(Image.FromFile("Error.gif"))
+            ImageList.Images.Add(Image.FromFile("Warning.bmp"))
+            ImageList.Images.Add(Image.FromFile("Information.jpg"))
+            JobListView.SmallImageList = ImageList
+        End If
         If JobID > 0 Then
             'Back to using webserver for this (not DB), save duplicating code to get real stati.
             Dim JobDetailsString As String = ClientFunctions.WSJobs.GetAuditRecordsAndStatus(JobID)
@@ -63,7 +66,7 @@ Public Class FormJobDetails
                 Dim timer As Date = CDate(JobDetails.Item(i).Item("DateTime").LastChild.Value)
                 SubItem.SubItems.Add(Format(timer, "dd MMM HH:mm:ss"))
                 SubItem.SubItems.Add(JobDetails.Item(i).Item("Status").LastChild.Value)
-                Dim result As String = JobDetails.Item(i).Item("ActionResults").LastChild.Value
+                Dim result As String = JobDetails.Item(i).Item("ActionResults").LastChild?.Value
                 If Not IsNothing(result) Then
                     SubItem.SubItems.Add(result)
                 End If

@@ -27,7 +27,7 @@ Module ClientFunctions
     End Sub
     ''' <summary>
     ''' Collects .xsn files under currentPath and all subfolders into one dictionary keyed by
-    ''' reversed write time. Subfolder calls fill the same dictionary, and one that throws returns
+    ''' reversed write time, then path. Subfolder calls fill the same dictionary, and one that throws returns
     ''' Nothing there while the caller keeps its entries. A failure at the top level returns
     ''' Nothing.
     ''' </summary>
@@ -46,10 +46,11 @@ Module ClientFunctions
                 ' a template.
                 If file.Substring(file.LastIndexOf(".") + 1).ToLower() = "xsn" Then
                     ' The key is Date.MaxValue ticks minus the write time, so a later file gets a
-                    ' smaller number: a file written one tick later gets a value one lower.
+                    ' smaller number: a file written one tick later gets a value one lower. The
+                    ' path follows, so two files written at the same tick are both kept.
                     currentDate = System.IO.File.GetLastWriteTime(file)
                     'Reverse order so most recent date goes to the top
-                    collectionFiles.Add((Date.MaxValue.Ticks - currentDate.Ticks), file)
+                    collectionFiles.Add((Date.MaxValue.Ticks - currentDate.Ticks) & file, file)
                 End If
             Next
 

@@ -52,7 +52,7 @@ Public Class FormAuditHistory
             Next
             cboitem = JobTypeCombo.Items.Add("All")
             JobTypeCombo.SelectedIndex = cboitem
-            LoadView(UsersCombo.SelectedText, ClientCombo.SelectedText, JobTypeCombo.SelectedText, DaysHistory.Text)
+            LoadView(UsersCombo.Text, ClientCombo.Text, JobTypeCombo.Text, DaysHistory.Text)
 
         Catch ex As Exception
             MsgBox("There was an Error populating this page. This can happen if the " & vbCrLf & _
@@ -82,11 +82,13 @@ Public Class FormAuditHistory
             listViewActions.ListViewItemSorter = Nothing
             ' The image order must match level - 1: Error, Warning, Information. The files are
             ' read from the current directory, and a missing file ends the load with False.
-            Dim il As New ImageList
-            il.Images.Add(System.Drawing.Image.FromFile("Error.gif"))
-            il.Images.Add(System.Drawing.Image.FromFile("Warning.bmp"))
-            il.Images.Add(System.Drawing.Image.FromFile("Information.jpg"))
-            listViewActions.SmallImageList = il
+            If listViewActions.SmallImageList Is Nothing Then
+                Dim il As New ImageList
+                il.Images.Add(System.Drawing.Image.FromFile("Error.gif"))
+                il.Images.Add(System.Drawing.Image.FromFile("Warning.bmp"))
+                il.Images.Add(System.Drawing.Image.FromFile("Information.jpg"))
+                listViewActions.SmallImageList = il
+            End If
             For i As Integer = 0 To xmlDoc.LastChild.ChildNodes.Count - 1
                 JobID = xmlDoc.LastChild.ChildNodes(i).Item("JobID").LastChild.Value
                 ' A job is added when its JobID differs from the previous row's, so each job's
@@ -138,9 +140,9 @@ Public Class FormAuditHistory
                         Dim EndDate As Date
                         EndDate = rowsW(rowsW.Count - 1).Item("DateTime").LastChild.Value
                         joblength = EndDate - StartDate
-                        ' Only the minutes and seconds parts are shown, so 1h 2m 5s displays as
-                        ' "2:05".
-                        Itm.SubItems.Add(Format(joblength.Minutes, "") & ":" & Format(joblength.Seconds, "00"))
+                        ' The whole minutes and the seconds part are shown, so 1h 2m 5s displays as
+                        ' "62:05".
+                        Itm.SubItems.Add(Format(Int(joblength.TotalMinutes), "") & ":" & Format(joblength.Seconds, "00"))
                     End If
 
                     'Now add each step of the process to the list view

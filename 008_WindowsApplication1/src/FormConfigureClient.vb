@@ -3,7 +3,8 @@ Public Class FormConfigureClient
     Dim myServers As List(Of InfoPathHelperSettings.WebServers)
 
     Private Sub Configure_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        myServers = thisServers
+        ' Changes go to a copy, which reaches the caller only when OK hands it back.
+        myServers = New List(Of InfoPathHelperSettings.WebServers)(thisServers)
         ReloadListBox()
     End Sub
 
@@ -20,6 +21,7 @@ Public Class FormConfigureClient
             myServers.Add(ConfigureClientsServerForm.ThisServer)
             ReloadListBox()
         End If
+        ConfigureClientsServerForm.Dispose()
     End Sub
 
     Private Sub buttonEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonEdit.Click
@@ -42,6 +44,7 @@ Public Class FormConfigureClient
             ConfigureClientsServerForm.ShowDialog()
             ' The edited entry goes back into the same position in the list.
             myServers.Item(ServersListBox.SelectedIndex) = ConfigureClientsServerForm.ThisServer
+            ConfigureClientsServerForm.Dispose()
             ReloadListBox()
         End If
     End Sub

@@ -14,13 +14,15 @@ Public Class FormJobDetails
 
     Private Sub PopulateForm()
         Try
-            Dim ImageList As New ImageList
-            ' These relative paths resolve against the working directory, and a missing file ends
-            ' up in the error message below.
-            ImageList.Images.Add(Image.FromFile("Error.gif"))
-            ImageList.Images.Add(Image.FromFile("Warning.bmp"))
-            ImageList.Images.Add(Image.FromFile("Information.jpg"))
-            JobListView.SmallImageList = ImageList
+            If JobListView.SmallImageList Is Nothing Then
+                Dim ImageList As New ImageList
+                ' These relative paths resolve against the working directory, and a missing file
+                ' ends up in the error message below.
+                ImageList.Images.Add(Image.FromFile("Error.gif"))
+                ImageList.Images.Add(Image.FromFile("Warning.bmp"))
+                ImageList.Images.Add(Image.FromFile("Information.jpg"))
+                JobListView.SmallImageList = ImageList
+            End If
 
             If JobID > 0 Then
                 'Get status info for previous Audit entries

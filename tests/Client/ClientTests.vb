@@ -71,9 +71,23 @@ Public Class ClientTests
         Return file
     End Function
 
-    Private Shared Sub Audit(ByVal jobID As Integer, ByVal actionID As Integer, ByVal level As Integer, Optional ByVal source As String = "alice", Optional ByVal computer As String = "PC1", Optional ByVal status As String = "Successfully Run SubAction")
+    Private Shared Sub Audit(ByVal jobID As Integer, ByVal actionID As Integer, ByVal level As Integer, Optional ByVal source As String = "alice", Optional ByVal computer As String = "PC1", Optional ByVal status As String = "Successfully Run SubAction", Optional ByVal results As String = "done")
         JobScheduler.Module1.connectionString = TestServers.ConnectionString
-        JobScheduler.Module1.InsertAudit(1, "Publish Form Template", jobID, actionID, "Step " & actionID, status, source, "C:\forms\Job" & jobID & ".xsn", computer, "stsadm", "done", level)
+        JobScheduler.Module1.InsertAudit(1, "Publish Form Template", jobID, actionID, "Step " & actionID, status, source, "C:\forms\Job" & jobID & ".xsn", computer, "stsadm", results, level)
+    End Sub
+
+    ' Answers the server list dialog (008's or 007's): adds http://c, deletes the first row and presses Cancel.
+    Private Sub AddDeleteAndCancel(ByVal shown As Form)
+        Dim press As Action(Of String) = Sub(name) CType(shown.Controls.Find(name, True)(0), Button).PerformClick()
+        If shown.GetType.Name = "ConfigureClientsServerSettings" Then
+            shown.Controls.Find("textSitename", True)(0).Text = "http://c"
+            press("buttonOK")
+        Else
+            press("buttonAdd")
+            CType(shown.Controls.Find("ServersListBox", True)(0), ListBox).SelectedIndex = 0
+            press("buttonDelete")
+            press("buttonCancel")
+        End If
     End Sub
 
     Private Function Saved() As ClientSettings
@@ -255,6 +269,11 @@ Public Class ClientTests
         Dim login As Net.NetworkCredential = WSJobs.Credentials
         Assert.Equal({"DOM", "bob", "pw"}, {login.Domain, login.UserName, login.Password})
         Assert.Empty(dialogs.Messages)
+
+        ' Cancel keeps the servers as they were.
+        dialogs.OnDialog = AddressOf AddDeleteAndCancel
+        startUp.ConfigureToolStripMenuItem.PerformClick()
+        Assert.Equal({site}, mySettings.Client.Servers.Select(Function(s) s.Sitename))
     End Sub
 
     <Fact>
@@ -409,6 +428,27 @@ Public Class ClientTests
         details.JobID = 31
         details.Show()
         Assert.Equal({"Job31.xsn", "alice", "2"}, {details.Controls("txtFilename").Text, details.Controls("txtUser").Text, CType(details.Controls("JobListView"), ListView).Items.Count.ToString})
+        ' A step that returned no text is listed too.
+        Audit(32, 1, 3, results:="")
+        details = Activator.CreateInstance(part("FormJobDetails"))
+        details.JobID = 32
+        details.Show()
+        Assert.Equal(1, CType(details.Controls("JobListView"), ListView).Items.Count)
+
+        ' Cancel leaves the caller's servers as they were.
+        Dim servers As New List(Of WebServers)({Server(site)})
+        Dim configure As Object = Activator.CreateInstance(part("FormConfigureClient"))
+        configure.thisServers = servers
+        dialogs.OnDialog = AddressOf AddDeleteAndCancel
+        configure.ShowDialog()
+        Assert.Equal({site}, servers.Select(Function(s) s.Sitename))
+
+        ' Templates are listed oldest first, by date and not by month name; two written in the same second are both listed.
+        Template("jan.xsn", New Date(2020, 1, 15))
+        Template("feb.xsn", New Date(2020, 2, 15))
+        Template("twin.xsn", New Date(2020, 2, 15))
+        Dim files As IDictionary(Of String, String) = part("ClientFunctions").GetMethod("GetFiles").Invoke(Nothing, {forms, Nothing})
+        Assert.Equal({"jan.xsn", "feb.xsn", "twin.xsn"}, files.Values.Select(Function(f) Path.GetFileName(f)))
     End Sub
 
     <Fact>
@@ -442,5 +482,8 @@ Public Class ClientTests
         Template("notes.txt", Now.AddMinutes(1))
         Assert.Equal({"NEW.XSN", "mid.xsn", "old.xsn"}, GetFiles(forms, Nothing).Values.Select(Function(f) Path.GetFileName(f)))
         Assert.Null(GetFiles(Path.Combine(forms, "missing"), Nothing))
+        ' Two templates written at the same moment are both listed.
+        Template("deep/twin.xsn", File.GetLastWriteTime(Path.Combine(forms, "deep/mid.xsn")))
+        Assert.Equal({"NEW.XSN", "mid.xsn", "twin.xsn", "old.xsn"}, GetFiles(forms, Nothing).Values.Select(Function(f) Path.GetFileName(f)))
     End Sub
 End Class
