@@ -197,10 +197,11 @@ Public Class JobTypesTableAdapter
         Me._commandCollection(0).CommandType = Global.System.Data.CommandType.Text
         Me._commandCollection(1) = New Global.System.Data.SqlClient.SqlCommand
         Me._commandCollection(1).Connection = Me.Connection
+        ' UpdateQuery is given no original server, only IsNull_Server, so its check on Server is whether it was null.
         Me._commandCollection(1).CommandText = "UPDATE [dbo].[JobTypes] SET [Name] = @Name, [Server] = @Server, [ServerConcurrenc"& _ 
             "y] = @ServerConcurrency, [FarmConcurrency] = @FarmConcurrency, [DeleteDuplicates"& _ 
             "] = @DeleteDuplicates WHERE (([ID] = @Original_ID) AND ([Name] = @Original_Name)"& _ 
-            " AND ((@IsNull_Server = 1 AND [Server] IS NULL) OR ([Server] = @Original_Server)"& _ 
+            " AND ((@IsNull_Server = 1 AND [Server] IS NULL) OR (@IsNull_Server = 0 AND [Server] IS NOT NULL)"& _ 
             ") AND ([ServerConcurrency] = @Original_ServerConcurrency) AND ([FarmConcurrency]"& _ 
             " = @Original_FarmConcurrency) AND ([DeleteDuplicates] = @Original_DeleteDuplicat"& _ 
             "es));"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"SELECT ID, Name, Server, ServerConcurrency, FarmConcurrency, D"& _ 

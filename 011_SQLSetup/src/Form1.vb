@@ -3,6 +3,7 @@ Imports System.IO
 Public Class Form1
 
     Dim instanceName As String
+    Dim configRestarted As Boolean
     Dim mySettings As InfoPathHelperSettings.AppSettings
     Dim OSQLPath As String
     Dim sourcePath As String = Application.StartupPath
@@ -14,7 +15,7 @@ Public Class Form1
 
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\100\Tools\Setup", False)
-        OSQLPath = regKey.GetValue("SQLPath").ToString + "Binn\OSQL.EXE"
+        If regKey IsNot Nothing Then OSQLPath = regKey.GetValue("SQLPath").ToString + "Binn\OSQL.EXE"
         If Not IO.File.Exists(OSQLPath) Then
             'Cannot find osql executable to attach databases automatically
             MsgBox("Cannot find the OSQL utility, used for attaching databases." & vbCrLf & _
@@ -22,7 +23,8 @@ Public Class Form1
             DeployAutomaticOption.Enabled = False
         Else
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Microsoft SQL Server\Instance Names\SQL", False)
-            If regKey.GetValue("XXX") IsNot Nothing Then
+            If regKey Is Nothing OrElse regKey.GetValue("XXX") IsNot Nothing OrElse regKey.GetValue("MSSQLSERVER") Is Nothing Then
+                ' Without a default instance the data folder is left for the user to browse to.
 
             Else
                 'Deployment not found
@@ -38,8 +40,8 @@ Public Class Form1
             mySettings = New InfoPathHelperSettings.AppSettings
             mySettings.LoadServerSettings()
 
-            ' Deploy is disabled only when both installer files are missing.
-            If Not IO.File.Exists(sourcePath & "\" & DBFile) And Not IO.File.Exists(sourcePath & "\" & DBLog) Then
+            ' Deploy is disabled when either installer file is missing.
+            If Not IO.File.Exists(sourcePath & "\" & DBFile) Or Not IO.File.Exists(sourcePath & "\" & DBLog) Then
                 MsgBox("Cannot find the installer copy of the databases, therefore the deployment option is unavailable.", MsgBoxStyle.Exclamation)
                 Deploy.Enabled = False
             End If
@@ -60,12 +62,13 @@ Public Class Form1
         If Command.IndexOf("/RestartConfigServerSettings") >= 0 Then
             ' Restart ConfigServerSettings.EXE.
             Shell("ConfigureServerSettings.exe", AppWinStyle.NormalFocus)
+            configRestarted = True
         End If
     End Sub
 
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ' Check to see if command-line option "/RestartConfigServerSettings" is set.
-        If Command.IndexOf("/RestartConfigServerSettings") >= 0 Then
+        ' Check to see if command-line option "/RestartConfigServerSettings" is set and FormClosing has not restarted it.
+        If Command.IndexOf("/RestartConfigServerSettings") >= 0 And Not configRestarted Then
             ' Restart ConfigServerSettings.EXE.
             Shell("ConfigureServerSettings.exe", AppWinStyle.NormalFocus)
         End If
@@ -128,7 +131,7 @@ Public Class Form1
             sw.Close()
             ' -E connects with Windows authentication and -i runs the script file. Shell waits up
             ' to 60 seconds for osql to exit.
-            Shell("""" & OSQLPath & """ -E -i """ & osqlFile & """", vbNormalFocus, True, 60000)
+            If Shell("""" & OSQLPath & """ -E -i """ & osqlFile & """", vbNormalFocus, True, 60000) <> 0 Then Throw New TimeoutException("OSQL did not finish within 60 seconds.")
             MsgBox("Database Attached.", MsgBoxStyle.Information)
             Detach.Enabled = True
         Catch ex As Exception
@@ -169,7 +172,7 @@ Public Class Form1
             ' Shell waits for each command in turn, up to 60000 ms (60 seconds), so the service
             ' stop precedes the detach.
             Shell("Net Stop InfoPathPublishingScheduler", vbNormalFocus, True, 60000)
-            Shell("""" & OSQLPath & """ -E -i """ & osqlFile & """", vbNormalFocus, True, 60000)
+            If Shell("""" & OSQLPath & """ -E -i """ & osqlFile & """", vbNormalFocus, True, 60000) <> 0 Then Throw New TimeoutException("OSQL did not finish within 60 seconds.")
             ' The files are deleted only after the detach, because SQL Server keeps attached
             ' database files open.
             System.IO.File.Delete(DatabasePath.Text & "\" & DBFile)

@@ -75,16 +75,18 @@ Public Class JobTypesTableAdapterTests
         Assert.Equal(1, adapter.Delete(id, name & "a", Nothing, False, True, True))
     End Sub
 
-    ' UpdateQuery's SQL names @Original_Server, which its command does not declare: SQL Server refuses it.
+    ' UpdateQuery, given whether the original server was null, for a job type without a server and then with one.
     <Fact>
-    Public Sub UpdateQueryIsRefusedForItsUndeclaredOriginalServer()
+    Public Sub UpdateQueryUpdatesTheJobType()
         Dim adapter As JobTypesTableAdapter = NewAdapter()
         Dim name As String = "Type " & Guid.NewGuid.ToString("N")
         Dim id As Integer = InsertJobType(adapter, name)
-        Dim ex As SqlException = Assert.Throws(Of SqlException)(Function() adapter.UpdateQuery(name & "b", Nothing, False, True, True, id, name, 1, False, True, True, id))
-        Assert.Equal(137, ex.Number)
-        Assert.Equal(name, Find(adapter, id).Name)
-        Assert.Equal(1, adapter.Delete(id, name, Nothing, False, True, True))
+        Assert.Equal(1, adapter.UpdateQuery(name & "b", "web1", False, True, True, id, name, 1, False, True, True, id))
+        Assert.Equal(1, adapter.UpdateQuery(name & "c", "web2", True, True, True, id, name & "b", 0, False, True, True, id))
+        Dim row As InfoPathFormsPublisherDataSet.JobTypesRow = Find(adapter, id)
+        Assert.Equal({name & "c", "web2", "True"}, {row.Name, row.Server, row.ServerConcurrency.ToString})
+        Assert.Equal(0, adapter.UpdateQuery(name & "d", Nothing, True, True, True, id, name & "c", 1, True, True, True, id))
+        Assert.Equal(1, adapter.Delete(id, name & "c", "web2", True, True, True))
     End Sub
 End Class
 
