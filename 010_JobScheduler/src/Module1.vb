@@ -258,19 +258,17 @@ Module Module1
         Dim sqlQuery As String = "Insert Into Audit (JobTypeID, JobTypeName, JobID, ActionID, ActionName, DateTime, Status, Source, Filename, Server, CommandLine, ActionResults, Notification) " & _
                 "values (" & JobTypeID.ToString & ", @JobTypeName, " & JobID.ToString & "," & ActionID.ToString & ", @ActionName, '" & Format(Now, "yyyy-MMM-dd HH:mm:ss") & "', @Status, " _
                 & "@Source, @Filename, @Server, @CommandLine, @ActionResults, " & Val(Notification).ToString & ")"
-        Dim statusText As String = Status
-        Dim resultsText As String = Results
 
         Try
             Dim sqlCommand As New SqlClient.SqlCommand(sqlQuery, db)
             sqlCommand.Parameters.AddWithValue("@JobTypeName", If(JobTypeName, String.Empty))
             sqlCommand.Parameters.AddWithValue("@ActionName", If(ActionName, String.Empty))
-            sqlCommand.Parameters.AddWithValue("@Status", statusText)
+            sqlCommand.Parameters.AddWithValue("@Status", Status)
             sqlCommand.Parameters.AddWithValue("@Source", If(Source, String.Empty))
             sqlCommand.Parameters.AddWithValue("@Filename", If(Filename, String.Empty))
             sqlCommand.Parameters.AddWithValue("@Server", If(Server, String.Empty))
             sqlCommand.Parameters.AddWithValue("@CommandLine", If(CommandLine, String.Empty))
-            sqlCommand.Parameters.AddWithValue("@ActionResults", resultsText)
+            sqlCommand.Parameters.AddWithValue("@ActionResults", Results)
             Dim dbAdapter As New SqlClient.SqlDataAdapter(sqlCommand)
             db.Open()
             rowsAffected = sqlCommand.ExecuteNonQuery
