@@ -122,7 +122,7 @@ Module ServiceHelper
                 myConnection.Close()
             End Using
             ' True only when exactly one row was removed. An unknown ID gives 0 and False.
-            Return CBool(result = 1)
+            Return result = 1
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Web Service", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, EventLogEntryType.Error, 6276)
             Return False
