@@ -58,7 +58,6 @@ Public Class Jobs
         ' Connect to database and save details
         ' Store the values in the database
         Dim mycon As SqlConnection = New SqlConnection(mySettings.Server.DBConnection)
-        Dim jobid As Integer
 
 
         ' The batch inserts and then selects the row whose ID equals SCOPE_IDENTITY(), so the
@@ -95,8 +94,7 @@ Public Class Jobs
 
             ' Row 0, column 0 of the "Contact" table is the ID returned by the trailing
             ' SELECT.
-            jobid = contactdataset.Tables(0).Rows(0).Item(0)
-            Return jobid
+            Return contactdataset.Tables(0).Rows(0).Item(0)
 
         Catch ex As Exception
             ' If writing the event log entry itself throws, that exception leaves the method
