@@ -54,9 +54,7 @@ Public Class Form1
         End If
     End Sub
 
-    ''' <summary>
-    ''' Command holds the arguments this program was started with.
-    ''' </summary>
+    ' Command holds the arguments this program was started with.
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Check to see if command-line option "/RestartConfigServerSettings" is set.
         If Command.IndexOf("/RestartConfigServerSettings") >= 0 Then
