@@ -73,12 +73,12 @@ Public Module ClientFunctions
             If CurrentServer.Username = "" Then
                 WSJobs.UseDefaultCredentials = True
             Else
-                Dim t As Integer = CurrentServer.Username.IndexOf("\")
+                Dim offset As Integer = CurrentServer.Username.IndexOf("\")
                 ' Only a backslash after the first character splits out a domain, so "CORP\ann"
                 ' gives user "ann" and domain "CORP".
-                If t > 0 Then
+                If offset > 0 Then
                     WSJobs.Credentials = New System.Net.NetworkCredential( _
-                    CurrentServer.Username.Substring(t + 1), CurrentServer.Password, CurrentServer.Username.Substring(0, t))
+                    CurrentServer.Username.Substring(offset + 1), CurrentServer.Password, CurrentServer.Username.Substring(0, offset))
                 Else
                     WSJobs.Credentials = New System.Net.NetworkCredential( _
                     CurrentServer.Username, CurrentServer.Password)
