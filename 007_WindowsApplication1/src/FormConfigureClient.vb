@@ -64,9 +64,9 @@ Public Class FormConfigureClient
 
     Private Sub ReloadListBox()
         Dim TempServer As New WebServers
-        Dim th As Integer
+        Dim selectedIndex As Integer
 
-        th = ServersListBox.SelectedIndex
+        selectedIndex = ServersListBox.SelectedIndex
 
         ServersListBox.Items.Clear()
 
@@ -75,10 +75,10 @@ Public Class FormConfigureClient
             ServersListBox.Items.Add(TempServer.Sitename)
         Next
 
-        ' With no selection, th is -1 and the selection stays cleared. After deleting the last
-        ' row, th equals Count, so the new last row is selected.
-        If th < ServersListBox.Items.Count Then
-            ServersListBox.SelectedIndex = th
+        ' With no selection, selectedIndex is -1 and the selection stays cleared. After deleting the
+        ' last row, selectedIndex equals Count, so the new last row is selected.
+        If selectedIndex < ServersListBox.Items.Count Then
+            ServersListBox.SelectedIndex = selectedIndex
         Else
             ServersListBox.SelectedIndex = ServersListBox.Items.Count - 1
         End If

@@ -54,18 +54,18 @@ Public Class FormConfigureClient
     ''' Delete use.
     ''' </summary>
     Private Sub ReloadListBox()
-        Dim y As New InfoPathHelperSettings.WebServers
-        Dim i As Integer
-        i = ServersListBox.SelectedIndex
+        Dim TempServer As New InfoPathHelperSettings.WebServers
+        Dim selectedIndex As Integer
+        selectedIndex = ServersListBox.SelectedIndex
         ServersListBox.Items.Clear()
-        For Each y In myServers
-            ServersListBox.Items.Add(y.Sitename)
+        For Each TempServer In myServers
+            ServersListBox.Items.Add(TempServer.Sitename)
         Next
         ' The previous row stays selected, and -1 stays unselected. If that row is gone, the last
         ' row is taken. Deleting row 2 of 3 leaves 2 rows and selects row 1, and an empty list
         ' gives -1.
-        If i < ServersListBox.Items.Count Then
-            ServersListBox.SelectedIndex = i
+        If selectedIndex < ServersListBox.Items.Count Then
+            ServersListBox.SelectedIndex = selectedIndex
         Else
             ServersListBox.SelectedIndex = ServersListBox.Items.Count - 1
         End If
