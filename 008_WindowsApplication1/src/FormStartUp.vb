@@ -8,8 +8,7 @@ Public Class FormStartUp
         If TypeOf My.User.CurrentPrincipal Is Security.Principal.WindowsPrincipal Then
 
             Dim parts() As String = Split(My.User.Name, "\")
-            Dim username As String = parts(1)
-            Return username
+            Return parts(1)
         Else
             Return My.User.Name
         End If
