@@ -78,7 +78,7 @@ Public Class FormStartUp
             End Try
 
             ' A relative icon path is resolved against the current working directory.
-            NotifyIcon1.Icon = New System.Drawing.Icon("INFOPATH 001.ico")
+            NotifyIcon1.Icon = New System.Drawing.Icon(notificationIconFilename)
 
             NotifyIcon1.ContextMenuStrip = ContextMenuStrip1
             NotifyIcon1.Visible = True
@@ -377,7 +377,7 @@ Public Class FormStartUp
         ' A JobID or ActionID of 0 leaves that part out of the balloon text.
         NotifyIcon1.BalloonTipText = Description & IIf(JobID > 0, ". JobID=" + JobID.ToString, "") & IIf(ActionID > 0, ". Step=" + ActionID.ToString, "") & ". Click here for more details."
         NotifyIcon1.Text = message
-        NotifyIcon1.Icon = New System.Drawing.Icon("INFOPATH 001.ico") 'reset icon
+        NotifyIcon1.Icon = New System.Drawing.Icon(notificationIconFilename) 'reset icon
         ' The balloon's JobID is kept in Tag so that clicking the balloon opens details for the
         ' job it announced.
         NotifyIcon1.Tag = JobID
