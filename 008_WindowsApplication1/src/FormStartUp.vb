@@ -88,14 +88,14 @@ Public Class FormStartUp
             AddPublishToActions()
             ShowStatusToolStripMenuItem.Enabled = Not WebServiceBroken
             'mark the correct notification level selected
-            Dim t As ToolStripMenuItem
-            t = ContextMenuStrip1.Items("NotificationOptionsToolStripMenuItem")
-            Dim tt As ToolStripMenuItem
+            Dim optionsMenu As ToolStripMenuItem
+            optionsMenu = ContextMenuStrip1.Items("NotificationOptionsToolStripMenuItem")
+            Dim levelItem As ToolStripMenuItem
             ' Level 3 selects index 0 (Show All), 2 selects index 1 (Show Warning) and 1 selects
             ' index 2 (Show Error), so this depends on the designer's drop-down order of those
             ' three items.
-            tt = t.DropDownItems(3 - mySettings.Client.NotificationLevel)
-            tt.Checked = True
+            levelItem = optionsMenu.DropDownItems(3 - mySettings.Client.NotificationLevel)
+            levelItem.Checked = True
             ' The splash is only hidden here if it has already set finishedLoading. Otherwise only
             ' the flag is set and the splash stays shown at this point.
             If splashScreen.finishedLoading = True Then
