@@ -138,7 +138,7 @@ Public Class FormStartUp
                     If auditXML.LastChild.ChildNodes.Count > 0 Then
                         'Look for any new errors since last notify:
                         notify = auditXML.SelectSingleNode("//Contact[Notification=" & Val(enumNotifcationLevel.Errors).ToString & "]")
-                        If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= 1 Then
+                        If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= enumNotifcationLevel.Errors Then
                             DisplayNotification("Job Failed", "There was an error with this Job", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.Errors)
                             'We just get notified of a failed Job hence remove this job from the list of jobs to check
                             CurrentJobs.Remove(notify("JobID").LastChild.Value)
@@ -147,14 +147,14 @@ Public Class FormStartUp
                             'look for any warnings or sub job completions
                             'lastJob and this job are different so look for a new audit for the same jobid greater than the one already recorded for this job
                             notify = auditXML.SelectSingleNode("//Contact[(Notification=" & Val(enumNotifcationLevel.Warnings).ToString & " and ActionID > " & lastJob.Stage.ToString & ")]")
-                            If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= 2 Then
+                            If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= enumNotifcationLevel.Warnings Then
                                 DisplayNotification("Warning", "There was a warning with one step of this Job", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.Warnings)
                                 'record the highest notification seen in the currentjobs collection
                                 lastJob.Stage = notify("ActionID").LastChild.Value
                             Else
                                 'look for any notifications
                                 notify = auditXML.SelectSingleNode("//Contact[(Notification=" & Val(enumNotifcationLevel.All).ToString & " and ActionID > " & lastJob.Stage.ToString & ")]")
-                                If Not IsNothing(notify) And mySettings.Client.NotificationLevel = 3 Then
+                                If Not IsNothing(notify) And mySettings.Client.NotificationLevel = enumNotifcationLevel.All Then
                                     DisplayNotification("Information", "A step of this Job completed", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.All)
                                     'record the highest notification seen in the currentjobs collection
                                     lastJob.Stage = notify("ActionID").LastChild.Value
