@@ -163,12 +163,12 @@ Public Class FormStartUp
 
                         End If
                         'now check again for last digit being maxnumber for the job in its jobtypename
-                        Dim count As Xml.XmlNodeList = auditXML.SelectNodes("//Contact[ActionID >= " & lastJob.Stage.ToString & "]")
-                        If Not IsNothing(count) AndAlso count.Count > 0 AndAlso CurrentJobs.Contains(lastJob.JobID) Then
-                            Dim max As Integer = WSJobs.MaximumSubActionStep(count(0)("JobTypeName").LastChild.Value)
-                            If count(count.Count - 1)("ActionID").LastChild.Value = max Then
-                                DisplayNotification("Information", "A Job has Completed", count(0)("JobID").LastChild.Value, 0, enumNotifcationLevel.All)
-                                CurrentJobs.Remove(count(0)("JobID").LastChild.Value)
+                        Dim laterAudits As Xml.XmlNodeList = auditXML.SelectNodes("//Contact[ActionID >= " & lastJob.Stage.ToString & "]")
+                        If Not IsNothing(laterAudits) AndAlso laterAudits.Count > 0 AndAlso CurrentJobs.Contains(lastJob.JobID) Then
+                            Dim max As Integer = WSJobs.MaximumSubActionStep(laterAudits(0)("JobTypeName").LastChild.Value)
+                            If laterAudits(laterAudits.Count - 1)("ActionID").LastChild.Value = max Then
+                                DisplayNotification("Information", "A Job has Completed", laterAudits(0)("JobID").LastChild.Value, 0, enumNotifcationLevel.All)
+                                CurrentJobs.Remove(laterAudits(0)("JobID").LastChild.Value)
                             End If
                         End If
                         maxJobs = CurrentJobs.Count
