@@ -407,33 +407,33 @@ Public Class FormStartUp
         files = GetFiles(mySettings.Client.FormsPath, Nothing)
         Dim colFiles As SortedDictionary(Of String, String).ValueCollection = files.Values
         Dim i As Integer = IIf(colFiles.Count > maxitems, colFiles.Count - maxitems, 0)
-        Dim found As Integer = ContextMenuStrip1.Items.IndexOfKey("ToolStripSeparator1")
+        Dim separatorIndex As Integer = ContextMenuStrip1.Items.IndexOfKey("ToolStripSeparator1")
         ' This walks backwards from the item just above SeparatorToolStripMenuItem down to the
         ' item after ToolStripSeparator1, so removals never shift positions still to be visited.
         ' Only tagged items (the file entries and "SnoopFolder" with Tag 99) are removed; designer
         ' items have no Tag.
-        For pos As Integer = ContextMenuStrip1.Items.Count - 3 To found + 1 Step -1 'skip the last 2 menu items (SeparatorToolStripMenuItem and QuitToolStripMenuItem)
+        For pos As Integer = ContextMenuStrip1.Items.Count - 3 To separatorIndex + 1 Step -1 'skip the last 2 menu items (SeparatorToolStripMenuItem and QuitToolStripMenuItem)
             If Not IsNothing(ContextMenuStrip1.Items(pos).Tag) Then
                 ContextMenuStrip1.Items.Remove(ContextMenuStrip1.Items(pos))
             End If
 
         Next
-        Dim p As System.Collections.Generic.SortedDictionary(Of String, String).ValueCollection.Enumerator = colFiles.GetEnumerator()
+        Dim fileEnumerator As System.Collections.Generic.SortedDictionary(Of String, String).ValueCollection.Enumerator = colFiles.GetEnumerator()
         accel = 0
         For j As Integer = 1 To maxitems
-            p.MoveNext()
-            If Not p.Current = "" Then
-                Debug.Print(p.Current)
+            fileEnumerator.MoveNext()
+            If Not fileEnumerator.Current = "" Then
+                Debug.Print(fileEnumerator.Current)
                 accel = j
                 Dim item As New ToolStripMenuItem
                 item.Name = accel
-                item.Text = accel & ") " & p.Current
-                item.Tag = p.Current
+                item.Text = accel & ") " & fileEnumerator.Current
+                item.Tag = fileEnumerator.Current
                 If WebServiceBroken Then item.Enabled = False
 
-                ' Entry j goes at found + j, which keeps the files in sorted order directly below
-                ' ToolStripSeparator1.
-                ContextMenuStrip1.Items.Insert(found + accel, item)
+                ' Entry j goes at separatorIndex + j, which keeps the files in sorted order directly
+                ' below ToolStripSeparator1.
+                ContextMenuStrip1.Items.Insert(separatorIndex + accel, item)
 
             End If
         Next
@@ -444,7 +444,7 @@ Public Class FormStartUp
 
         ' "Monitor Folder..." goes right after the last file added. With no files, accel is still
         ' 0 and it lands directly below the separator.
-        ContextMenuStrip1.Items.Insert(found + Val(accel) + 1, item2)
+        ContextMenuStrip1.Items.Insert(separatorIndex + Val(accel) + 1, item2)
 
     End Sub
     Private Sub AddJobActions()
