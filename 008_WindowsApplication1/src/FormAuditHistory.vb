@@ -95,23 +95,23 @@ Public Class FormAuditHistory
                 ' rows are expected to be next to each other.
                 If JobID <> lastJobID Then
                     lastJobID = JobID
-                    Dim rowsW As XmlNodeList
+                    Dim jobRows As XmlNodeList
                     Dim Itm As ListViewItem
                     ' The // path searches the whole document, so every row for this JobID is
                     ' found in document order. Row 0 gives the start time and the last row gives
                     ' the end time.
-                    rowsW = xmlDoc.LastChild.SelectNodes("//AuditRecords[JobID=" & JobID.ToString & "]")
+                    jobRows = xmlDoc.LastChild.SelectNodes("//AuditRecords[JobID=" & JobID.ToString & "]")
                     Itm = New ListViewItem
-                    If rowsW.Count > 0 Then
+                    If jobRows.Count > 0 Then
                         'It can have more than one log
                         'figure out the worse case condition of the log
                         'if job notifcation level was Information in some and Error in others, error wins and alert level will be on error.
                         Dim NotificationLevel As ClientFunctions.enumNotifcationLevel = ClientFunctions.enumNotifcationLevel.All
-                        For j = 0 To rowsW.Count - 1
+                        For j = 0 To jobRows.Count - 1
                             ' The lowest Notification value wins. Rows with 3, 1, 3 give level 1,
                             ' which becomes image index 0 (Error.gif). The scan only ever lowers
                             ' the value from All, so All must be greater than every level.
-                            If Val(rowsW(j).Item("Notification").LastChild.Value) < NotificationLevel Then NotificationLevel = Val(rowsW(j).Item("Notification").LastChild.Value)
+                            If Val(jobRows(j).Item("Notification").LastChild.Value) < NotificationLevel Then NotificationLevel = Val(jobRows(j).Item("Notification").LastChild.Value)
                         Next
                         'Add a new listview...with the image passed as a parameter
                         'these correspond to the the enumerated values of Information, Warning, and Error.
@@ -123,22 +123,22 @@ Public Class FormAuditHistory
                         Itm.SubItems.Add(JobID.ToString)
                         'add the filename
                         Dim FullFilename As String
-                        FullFilename = rowsW(0).Item("Filename").LastChild.Value
+                        FullFilename = jobRows(0).Item("Filename").LastChild.Value
                         ' LastIndexOf returns -1 when there is no backslash, so the whole name is
                         ' kept. "C:\jobs\a.doc" becomes "a.doc".
                         FullFilename = FullFilename.Substring(FullFilename.LastIndexOf("\") + 1)
                         Itm.SubItems.Add(FullFilename)
-                        Itm.SubItems.Add(rowsW(0).Item("Source").LastChild.Value)
+                        Itm.SubItems.Add(jobRows(0).Item("Source").LastChild.Value)
                         'add the computer
-                        Itm.SubItems.Add(rowsW(0).Item("Server").LastChild.Value)
+                        Itm.SubItems.Add(jobRows(0).Item("Server").LastChild.Value)
                         Dim StartDate As Date
-                        StartDate = rowsW(0).Item("DateTime").LastChild.Value
+                        StartDate = jobRows(0).Item("DateTime").LastChild.Value
                         'add the start date as the last column
                         Itm.SubItems.Add(Format(StartDate, "dd MMM HH:mm:ss"))
                         'add the duration as the last column
                         Dim joblength As TimeSpan
                         Dim EndDate As Date
-                        EndDate = rowsW(rowsW.Count - 1).Item("DateTime").LastChild.Value
+                        EndDate = jobRows(jobRows.Count - 1).Item("DateTime").LastChild.Value
                         joblength = EndDate - StartDate
                         ' The whole minutes and the seconds part are shown, so 1h 2m 5s displays as
                         ' "62:05".
@@ -148,7 +148,7 @@ Public Class FormAuditHistory
                     'Now add each step of the process to the list view
                     'determine when the step was completed successfully or not
                     'when complete, color the block of the listview item.
-                    For k = 0 To rowsW.Count - 1
+                    For k = 0 To jobRows.Count - 1
                         ' The designer defines 7 fixed columns, so step k needs column 7 + k; a
                         ' column is added when the count is 7 + k or less. A 3-step job on a fresh
                         ' list grows the count from 7 to 10. Step columns are never removed, so
@@ -164,15 +164,15 @@ Public Class FormAuditHistory
                         'Add an empty subitem for the cell
                         lvs = Itm.SubItems.Add("")
                         Dim notificationStatus As String
-                        notificationStatus = rowsW(k).Item("Status").LastChild.Value
+                        notificationStatus = jobRows(k).Item("Status").LastChild.Value
 
                         'Color the cell
                         'Check for successful Completion
-                        If k = rowsW.Count - 1 And notificationStatus.IndexOf("Job Completed Successfully") > -1 Then
+                        If k = jobRows.Count - 1 And notificationStatus.IndexOf("Job Completed Successfully") > -1 Then
                             lvs.BackColor = System.Drawing.Color.Green
                         Else
                             'Check for Failure
-                            Select Case rowsW(k).Item("Notification").LastChild.Value
+                            Select Case jobRows(k).Item("Notification").LastChild.Value
                                 ' Any Notification value other than 1 to 3 leaves the cell
                                 ' uncoloured.
                                 Case "1"
