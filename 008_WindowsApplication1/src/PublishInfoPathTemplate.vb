@@ -13,7 +13,7 @@ Public Class PublishInfoPathTemplate
     Public Function Publish(ByVal LocalTemplateFilename As String) As Integer
 
         Dim myBag As New InfoPathHelperSettings.PropertyBag
-        Dim objStatus As String
+        Dim duplicate As String
         If myBag.AddFile(LocalTemplateFilename) = False Then Return enumPublishStatus.FileLocked
 
         myBag.Add("URL", ClientFunctions.mySettings.Client.Servers(ClientFunctions.mySettings.Client.CurrentServer).Sitename)
@@ -25,13 +25,13 @@ Public Class PublishInfoPathTemplate
         Dim myJob As New ClientFunctions.CurrentJob
 
         Try
-            myJob.JobID = ClientFunctions.WSJobs.AddJob(ClientFunctions.mySettings.Client.JobType, propBag, objStatus)
+            myJob.JobID = ClientFunctions.WSJobs.AddJob(ClientFunctions.mySettings.Client.JobType, propBag, duplicate)
         Catch ex As Exception
             Return enumPublishStatus.ServerUnavailable
         End Try
 
-        ' Any non-empty objStatus from AddJob is reported as a duplicate, whatever its text.
-        If objStatus.Length > 0 Then
+        ' Any non-empty duplicate text from AddJob is reported as DuplicateOnServer, whatever it says.
+        If duplicate.Length > 0 Then
             Return enumPublishStatus.DuplicateOnServer
         End If
 
