@@ -15,7 +15,7 @@ Public Class FormJobDetails
 
     Private Sub PopulateForm()
         Dim ImageList As ImageList
-        Dim SubItem As ListViewItem
+        Dim Item As ListViewItem
         Dim i As Integer
 
         If JobListView.SmallImageList Is Nothing Then
@@ -54,21 +54,21 @@ Public Class FormJobDetails
 
             ' Clearing first stops a refresh from adding the rows twice.
             JobListView.Items.Clear()
-            SubItem = New ListViewItem
+            Item = New ListViewItem
             For i = 0 To JobDetailsXML.LastChild.ChildNodes.Count - 1
                 Dim JobDetails As XmlNodeList = JobDetailsXML.LastChild.ChildNodes
                 Dim JobStepNumStr As String = JobDetails.Item(i).Item("ActionID").LastChild.Value
                 ' Notification values 1, 2 and 3 map to image indices 0, 1 and 2, so the order of
                 ' the images added above must match.
-                SubItem = JobListView.Items.Add(" " & JobStepNumStr, CInt(JobDetails.Item(i).Item("Notification").LastChild.Value) - 1) 'informational = +1 from others, adjust index down.
-                SubItem.SubItems.Add(JobStepNumStr)
-                SubItem.SubItems.Add(JobDetails.Item(i).Item("ActionName").LastChild.Value)
-                Dim timer As Date = CDate(JobDetails.Item(i).Item("DateTime").LastChild.Value)
-                SubItem.SubItems.Add(Format(timer, "dd MMM HH:mm:ss"))
-                SubItem.SubItems.Add(JobDetails.Item(i).Item("Status").LastChild.Value)
+                Item = JobListView.Items.Add(" " & JobStepNumStr, CInt(JobDetails.Item(i).Item("Notification").LastChild.Value) - 1) 'informational = +1 from others, adjust index down.
+                Item.SubItems.Add(JobStepNumStr)
+                Item.SubItems.Add(JobDetails.Item(i).Item("ActionName").LastChild.Value)
+                Dim AuditDateTime As Date = CDate(JobDetails.Item(i).Item("DateTime").LastChild.Value)
+                Item.SubItems.Add(Format(AuditDateTime, "dd MMM HH:mm:ss"))
+                Item.SubItems.Add(JobDetails.Item(i).Item("Status").LastChild.Value)
                 Dim result As String = JobDetails.Item(i).Item("ActionResults").LastChild?.Value
                 If Not IsNothing(result) Then
-                    SubItem.SubItems.Add(result)
+                    Item.SubItems.Add(result)
                 End If
             Next
 
