@@ -8,8 +8,7 @@ Public Class FormStartUp
         If TypeOf My.User.CurrentPrincipal Is Security.Principal.WindowsPrincipal Then
 
             Dim parts() As String = Split(My.User.Name, "\")
-            Dim username As String = parts(1)
-            Return username
+            Return parts(1)
         Else
             Return My.User.Name
         End If
@@ -79,7 +78,7 @@ Public Class FormStartUp
             End Try
 
             ' A relative icon path is resolved against the current working directory.
-            NotifyIcon1.Icon = New System.Drawing.Icon("INFOPATH 001.ico")
+            NotifyIcon1.Icon = New System.Drawing.Icon(notificationIconFilename)
 
             NotifyIcon1.ContextMenuStrip = ContextMenuStrip1
             NotifyIcon1.Visible = True
@@ -89,14 +88,14 @@ Public Class FormStartUp
             AddPublishToActions()
             ShowStatusToolStripMenuItem.Enabled = Not WebServiceBroken
             'mark the correct notification level selected
-            Dim t As ToolStripMenuItem
-            t = ContextMenuStrip1.Items("NotificationOptionsToolStripMenuItem")
-            Dim tt As ToolStripMenuItem
+            Dim optionsMenu As ToolStripMenuItem
+            optionsMenu = ContextMenuStrip1.Items("NotificationOptionsToolStripMenuItem")
+            Dim levelItem As ToolStripMenuItem
             ' Level 3 selects index 0 (Show All), 2 selects index 1 (Show Warning) and 1 selects
             ' index 2 (Show Error), so this depends on the designer's drop-down order of those
             ' three items.
-            tt = t.DropDownItems(3 - mySettings.Client.NotificationLevel)
-            tt.Checked = True
+            levelItem = optionsMenu.DropDownItems(3 - mySettings.Client.NotificationLevel)
+            levelItem.Checked = True
             ' The splash is only hidden here if it has already set finishedLoading. Otherwise only
             ' the flag is set and the splash stays shown at this point.
             If splashScreen.finishedLoading = True Then
@@ -139,7 +138,7 @@ Public Class FormStartUp
                     If auditXML.LastChild.ChildNodes.Count > 0 Then
                         'Look for any new errors since last notify:
                         notify = auditXML.SelectSingleNode("//Contact[Notification=" & Val(enumNotifcationLevel.Errors).ToString & "]")
-                        If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= 1 Then
+                        If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= enumNotifcationLevel.Errors Then
                             DisplayNotification("Job Failed", "There was an error with this Job", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.Errors)
                             'We just get notified of a failed Job hence remove this job from the list of jobs to check
                             CurrentJobs.Remove(notify("JobID").LastChild.Value)
@@ -148,14 +147,14 @@ Public Class FormStartUp
                             'look for any warnings or sub job completions
                             'lastJob and this job are different so look for a new audit for the same jobid greater than the one already recorded for this job
                             notify = auditXML.SelectSingleNode("//Contact[(Notification=" & Val(enumNotifcationLevel.Warnings).ToString & " and ActionID > " & lastJob.Stage.ToString & ")]")
-                            If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= 2 Then
+                            If Not IsNothing(notify) And mySettings.Client.NotificationLevel >= enumNotifcationLevel.Warnings Then
                                 DisplayNotification("Warning", "There was a warning with one step of this Job", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.Warnings)
                                 'record the highest notification seen in the currentjobs collection
                                 lastJob.Stage = notify("ActionID").LastChild.Value
                             Else
                                 'look for any notifications
                                 notify = auditXML.SelectSingleNode("//Contact[(Notification=" & Val(enumNotifcationLevel.All).ToString & " and ActionID > " & lastJob.Stage.ToString & ")]")
-                                If Not IsNothing(notify) And mySettings.Client.NotificationLevel = 3 Then
+                                If Not IsNothing(notify) And mySettings.Client.NotificationLevel = enumNotifcationLevel.All Then
                                     DisplayNotification("Information", "A step of this Job completed", notify("JobID").LastChild.Value, notify("ActionID").LastChild.Value, enumNotifcationLevel.All)
                                     'record the highest notification seen in the currentjobs collection
                                     lastJob.Stage = notify("ActionID").LastChild.Value
@@ -164,12 +163,12 @@ Public Class FormStartUp
 
                         End If
                         'now check again for last digit being maxnumber for the job in its jobtypename
-                        Dim count As Xml.XmlNodeList = auditXML.SelectNodes("//Contact[ActionID >= " & lastJob.Stage.ToString & "]")
-                        If Not IsNothing(count) AndAlso count.Count > 0 AndAlso CurrentJobs.Contains(lastJob.JobID) Then
-                            Dim max As Integer = WSJobs.MaximumSubActionStep(count(0)("JobTypeName").LastChild.Value)
-                            If count(count.Count - 1)("ActionID").LastChild.Value = max Then
-                                DisplayNotification("Information", "A Job has Completed", count(0)("JobID").LastChild.Value, 0, enumNotifcationLevel.All)
-                                CurrentJobs.Remove(count(0)("JobID").LastChild.Value)
+                        Dim laterAudits As Xml.XmlNodeList = auditXML.SelectNodes("//Contact[ActionID >= " & lastJob.Stage.ToString & "]")
+                        If Not IsNothing(laterAudits) AndAlso laterAudits.Count > 0 AndAlso CurrentJobs.Contains(lastJob.JobID) Then
+                            Dim max As Integer = WSJobs.MaximumSubActionStep(laterAudits(0)("JobTypeName").LastChild.Value)
+                            If laterAudits(laterAudits.Count - 1)("ActionID").LastChild.Value = max Then
+                                DisplayNotification("Information", "A Job has Completed", laterAudits(0)("JobID").LastChild.Value, 0, enumNotifcationLevel.All)
+                                CurrentJobs.Remove(laterAudits(0)("JobID").LastChild.Value)
                             End If
                         End If
                         maxJobs = CurrentJobs.Count
@@ -378,7 +377,7 @@ Public Class FormStartUp
         ' A JobID or ActionID of 0 leaves that part out of the balloon text.
         NotifyIcon1.BalloonTipText = Description & IIf(JobID > 0, ". JobID=" + JobID.ToString, "") & IIf(ActionID > 0, ". Step=" + ActionID.ToString, "") & ". Click here for more details."
         NotifyIcon1.Text = message
-        NotifyIcon1.Icon = New System.Drawing.Icon("INFOPATH 001.ico") 'reset icon
+        NotifyIcon1.Icon = New System.Drawing.Icon(notificationIconFilename) 'reset icon
         ' The balloon's JobID is kept in Tag so that clicking the balloon opens details for the
         ' job it announced.
         NotifyIcon1.Tag = JobID
@@ -408,33 +407,33 @@ Public Class FormStartUp
         files = GetFiles(mySettings.Client.FormsPath, Nothing)
         Dim colFiles As SortedDictionary(Of String, String).ValueCollection = files.Values
         Dim i As Integer = IIf(colFiles.Count > maxitems, colFiles.Count - maxitems, 0)
-        Dim found As Integer = ContextMenuStrip1.Items.IndexOfKey("ToolStripSeparator1")
+        Dim separatorIndex As Integer = ContextMenuStrip1.Items.IndexOfKey("ToolStripSeparator1")
         ' This walks backwards from the item just above SeparatorToolStripMenuItem down to the
         ' item after ToolStripSeparator1, so removals never shift positions still to be visited.
         ' Only tagged items (the file entries and "SnoopFolder" with Tag 99) are removed; designer
         ' items have no Tag.
-        For pos As Integer = ContextMenuStrip1.Items.Count - 3 To found + 1 Step -1 'skip the last 2 menu items (SeparatorToolStripMenuItem and QuitToolStripMenuItem)
+        For pos As Integer = ContextMenuStrip1.Items.Count - 3 To separatorIndex + 1 Step -1 'skip the last 2 menu items (SeparatorToolStripMenuItem and QuitToolStripMenuItem)
             If Not IsNothing(ContextMenuStrip1.Items(pos).Tag) Then
                 ContextMenuStrip1.Items.Remove(ContextMenuStrip1.Items(pos))
             End If
 
         Next
-        Dim p As System.Collections.Generic.SortedDictionary(Of String, String).ValueCollection.Enumerator = colFiles.GetEnumerator()
+        Dim fileEnumerator As System.Collections.Generic.SortedDictionary(Of String, String).ValueCollection.Enumerator = colFiles.GetEnumerator()
         accel = 0
         For j As Integer = 1 To maxitems
-            p.MoveNext()
-            If Not p.Current = "" Then
-                Debug.Print(p.Current)
+            fileEnumerator.MoveNext()
+            If Not fileEnumerator.Current = "" Then
+                Debug.Print(fileEnumerator.Current)
                 accel = j
                 Dim item As New ToolStripMenuItem
                 item.Name = accel
-                item.Text = accel & ") " & p.Current
-                item.Tag = p.Current
+                item.Text = accel & ") " & fileEnumerator.Current
+                item.Tag = fileEnumerator.Current
                 If WebServiceBroken Then item.Enabled = False
 
-                ' Entry j goes at found + j, which keeps the files in sorted order directly below
-                ' ToolStripSeparator1.
-                ContextMenuStrip1.Items.Insert(found + accel, item)
+                ' Entry j goes at separatorIndex + j, which keeps the files in sorted order directly
+                ' below ToolStripSeparator1.
+                ContextMenuStrip1.Items.Insert(separatorIndex + accel, item)
 
             End If
         Next
@@ -445,7 +444,7 @@ Public Class FormStartUp
 
         ' "Monitor Folder..." goes right after the last file added. With no files, accel is still
         ' 0 and it lands directly below the separator.
-        ContextMenuStrip1.Items.Insert(found + Val(accel) + 1, item2)
+        ContextMenuStrip1.Items.Insert(separatorIndex + Val(accel) + 1, item2)
 
     End Sub
     Private Sub AddJobActions()
