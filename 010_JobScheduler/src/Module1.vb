@@ -66,15 +66,15 @@ Module Module1
         Dim actionID As Integer = CInt(xmlCurrentJob("CurrentAction").InnerText)
         Dim actionName As String = xmlCurrentJob("ActionName").InnerText
 
-        Dim jobSource As String = If(xmlCurrentJob("Status")?.InnerText, "")
-        Dim jobServer As String = If(xmlCurrentJob("Source")?.InnerText, "")
+        Dim jobStatus As String = If(xmlCurrentJob("Status")?.InnerText, "")
+        Dim jobSource As String = If(xmlCurrentJob("Source")?.InnerText, "")
         Dim jobFileName As String = If(xmlCurrentJob("Filename")?.InnerText, "")
         Dim subActionCommandLine As String = xmlCurrentJob("CommandLine").InnerText
-        Dim jobFilter As String = If(xmlCurrentJob("Server")?.InnerText, "")
+        Dim jobServer As String = If(xmlCurrentJob("Server")?.InnerText, "")
         Dim results As String = ""
 
         ' substitute appropriate values from settings file (eventually configuration)
-        strCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobFilter).Replace("%Category%", FormCategory))
+        strCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobServer).Replace("%Category%", FormCategory))
         ' Add execution command here:
         ' before each execution create the bat file.
         strCommand = strCommand & " > " & fileCache & "\logging.log"
@@ -92,7 +92,7 @@ Module Module1
 
             If runResult <> 0 Then
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted.", _
-                        jobServer, jobFileName, jobFilter, subActionCommandLine, results, enumNotifcationLevel.Errors)
+                        jobSource, jobFileName, jobServer, subActionCommandLine, results, enumNotifcationLevel.Errors)
                 ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
                 DeleteJob(jobID)
                 UpdateJobRunning(jobID, False)
@@ -104,16 +104,16 @@ Module Module1
             If actionID = subActionMax Then
                 DeleteJob(jobID)
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Job Completed Successfully", _
-                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, strCommand, results, NotificationLevel)
             Else
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Successfully Run SubAction", _
-                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, strCommand, results, NotificationLevel)
                 UpdateJobStep(jobID, actionID + 1, "Processing")
             End If
             Return True
         Catch ex As Exception
             InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted. " & ex.Message, _
-                        jobServer, jobFileName, jobFilter, strCommand, results, enumNotifcationLevel.Errors)
+                        jobSource, jobFileName, jobServer, strCommand, results, enumNotifcationLevel.Errors)
             ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
             DeleteJob(jobID)
             UpdateJobRunning(jobID, False)
