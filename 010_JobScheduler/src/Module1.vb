@@ -56,7 +56,7 @@ Module Module1
     End Sub
 
     Public Function ProcessThis(ByVal xmlCurrentJob As Xml.XmlNode, ByVal currentJobType As String) As Boolean
-        Dim strBat, strCommand As String
+        Dim batchFilename, batchCommand As String
         Dim NotificationLevel As enumNotifcationLevel
         Dim runResult As Integer
         ' Columns are read by name, as the dataset XML leaves out those that are NULL.
@@ -74,20 +74,20 @@ Module Module1
         Dim results As String = ""
 
         ' substitute appropriate values from settings file (eventually configuration)
-        strCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobServer).Replace("%Category%", FormCategory))
+        batchCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobServer).Replace("%Category%", FormCategory))
         ' Add execution command here:
         ' before each execution create the bat file.
-        strCommand = strCommand & " > " & fileCache & "\logging.log"
+        batchCommand = batchCommand & " > " & fileCache & "\logging.log"
 
-        strBat = fileCache & "\batch.bat"
+        batchFilename = fileCache & "\batch.bat"
 
-        Dim sw As New System.IO.StreamWriter(strBat, False)
-        sw.WriteLine(strCommand)
+        Dim sw As New System.IO.StreamWriter(batchFilename, False)
+        sw.WriteLine(batchCommand)
         sw.Close()
 
         Try
             UpdateJobRunning(jobID, True)
-            runResult = Shell(strBat, AppWinStyle.Hide, True, 240000)
+            runResult = Shell(batchFilename, AppWinStyle.Hide, True, 240000)
             results = GetResultsInfo(NotificationLevel)
 
             If runResult <> 0 Then
@@ -104,16 +104,16 @@ Module Module1
             If actionID = subActionMax Then
                 DeleteJob(jobID)
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Job Completed Successfully", _
-                            jobSource, jobFileName, jobServer, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, batchCommand, results, NotificationLevel)
             Else
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Successfully Run SubAction", _
-                            jobSource, jobFileName, jobServer, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, batchCommand, results, NotificationLevel)
                 UpdateJobStep(jobID, actionID + 1, "Processing")
             End If
             Return True
         Catch ex As Exception
             InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted. " & ex.Message, _
-                        jobSource, jobFileName, jobServer, strCommand, results, enumNotifcationLevel.Errors)
+                        jobSource, jobFileName, jobServer, batchCommand, results, enumNotifcationLevel.Errors)
             ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
             DeleteJob(jobID)
             UpdateJobRunning(jobID, False)
