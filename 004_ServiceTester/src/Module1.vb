@@ -88,7 +88,7 @@ Module Module1
         Dim SiteURL As String = "http://portal.intranet.example/"
         LogFileContents = ""
         Dim ContactName As String = "Dummy"
-        Dim logInfo As String
+        Dim batchCommand As String
 
         If HasBatchMetaCharacters(filename) Then
             InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Invalid file name. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
@@ -96,13 +96,13 @@ Module Module1
             Return False
         End If
 
-        logInfo = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", ContactName)
-        logInfo = logInfo & " > " & fileCache & "\logging.log"
+        batchCommand = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", ContactName)
+        batchCommand = batchCommand & " > " & fileCache & "\logging.log"
 
         batchFilename = fileCache & "\batch.bat"
         Dim tw As System.IO.StreamWriter
         tw = New System.IO.StreamWriter(batchFilename, False)
-        tw.WriteLine(logInfo)
+        tw.WriteLine(batchCommand)
         tw.Close()
 
         Try
@@ -123,7 +123,7 @@ Module Module1
                 InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
             Else
                 'Record Results on Audit
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, logInfo, LogFileContents, Notification)
+                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, batchCommand, LogFileContents, Notification)
                 UpdateJobStep(JobID, CurrentAction + 1, "Processing")
             End If
             retVal = True
