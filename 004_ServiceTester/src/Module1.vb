@@ -66,15 +66,15 @@ Module Module1
 
     Public Function ProcessThis(ByVal xmlCurrentJob As XmlNode, ByVal currentJobType As String) As Boolean
         Dim retVal As Boolean
-        Dim ID As Integer
-        Dim FormName, actionname, JobStatus, Source, filename, Server, commandline, batchFilename As String
+        Dim jobTypeID As Integer
+        Dim jobTypeName, actionname, JobStatus, Source, filename, Server, commandline, batchFilename As String
         Dim JobID, CurrentAction As Integer
         Dim LogFileContents As String
         Dim Notification As enumNotifcationLevel
 
         ' Read by name, as the dataset XML leaves out the columns that are NULL.
-        ID = xmlCurrentJob.Item("ID").InnerText
-        FormName = xmlCurrentJob.Item("name").InnerText
+        jobTypeID = xmlCurrentJob.Item("ID").InnerText
+        jobTypeName = xmlCurrentJob.Item("name").InnerText
         JobID = xmlCurrentJob.Item("JobID").InnerText
         CurrentAction = xmlCurrentJob.Item("CurrentAction").InnerText
         actionname = xmlCurrentJob.Item("ActionName").InnerText
@@ -91,7 +91,7 @@ Module Module1
         Dim batchCommand As String
 
         If HasBatchMetaCharacters(filename) Then
-            InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Invalid file name. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+            InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Invalid file name. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
             DeleteJob(JobID)
             Return False
         End If
@@ -111,7 +111,7 @@ Module Module1
             RetCode = Shell(batchFilename, AppWinStyle.Hide, True, 60000)
             LogFileContents = GetResultsInfo(Notification)
             If RetCode <> 0 Then
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
                 DeleteJob(JobID)
                 UpdateJobRunning(JobID, False)
                 Return False
@@ -120,15 +120,15 @@ Module Module1
             Dim MaxResult As Integer = MaximumSubActionStep(currentJobType)
             If CurrentAction = MaxResult Then
                 DeleteJob(JobID)
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
             Else
                 'Record Results on Audit
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, batchCommand, LogFileContents, Notification)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, batchCommand, LogFileContents, Notification)
                 UpdateJobStep(JobID, CurrentAction + 1, "Processing")
             End If
             retVal = True
         Catch ex As Exception
-            InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted. " & ex.Message, Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+            InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted. " & ex.Message, Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
             DeleteJob(JobID)
             UpdateJobRunning(JobID, False)
             retVal = False
