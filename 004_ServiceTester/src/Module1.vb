@@ -87,7 +87,7 @@ Module Module1
         Dim BinFolder As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN"
         Dim SiteURL As String = "http://portal.intranet.example/"
         LogFileContents = ""
-        Dim ContactName As String = "Dummy"
+        Dim formCategory As String = "Dummy"
         Dim batchCommand As String
 
         If HasBatchMetaCharacters(filename) Then
@@ -96,7 +96,7 @@ Module Module1
             Return False
         End If
 
-        batchCommand = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", ContactName)
+        batchCommand = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", formCategory)
         batchCommand = batchCommand & " > " & fileCache & "\logging.log"
 
         batchFilename = fileCache & "\batch.bat"
