@@ -117,8 +117,8 @@ Module Module1
                 Return False
             End If
 
-            Dim MaxResult As Integer = MaximumSubActionStep(currentJobType)
-            If CurrentAction = MaxResult Then
+            Dim subActionMax As Integer = MaximumSubActionStep(currentJobType)
+            If CurrentAction = subActionMax Then
                 DeleteJob(JobID)
                 InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
             Else
