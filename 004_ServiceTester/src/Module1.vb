@@ -23,11 +23,11 @@ Module Module1
 
     Public Sub CheckJobStatus()
         Dim xmlDoc As New XmlDocument
-        Dim strLastContact As String
+        Dim currentJobType As String
         Dim ContactNode As XmlNode
         Dim currentJobList As XmlNodeList
 
-        strLastContact = ""
+        currentJobType = ""
         xmlDoc.LoadXml(GetLatestJobs)
 
         If xmlDoc.SelectNodes("//Contact").Count = 0 Then Return
@@ -35,9 +35,9 @@ Module Module1
         For Each ContactNode In xmlDoc.DocumentElement.ChildNodes
             'If the contact that requested this op is already 
             ' ... being serviced then lets move on
-            If (strLastContact <> ContactNode.Item("name").InnerXml) Then
-                strLastContact = ContactNode.Item("name").InnerXml
-                currentJobList = xmlDoc.SelectNodes("//Contact[(name=""" & strLastContact & """ and Locked=""false"")]")
+            If (currentJobType <> ContactNode.Item("name").InnerXml) Then
+                currentJobType = ContactNode.Item("name").InnerXml
+                currentJobList = xmlDoc.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
                 If currentJobList.Count <= 0 Then Continue For
 
                 Dim i As Integer
@@ -50,15 +50,15 @@ Module Module1
                     'NOTE The job ID should change...
                     If (currentJobList.Item(i).Item("GateKeeper").InnerText = "false" Or _
                        JobID <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
-                        ProcessThis(currentJobList(i), strLastContact)
+                        ProcessThis(currentJobList(i), currentJobType)
                         started = True
                     End If
                     i += 1
                 End While
                 If started = False Then
                     'If we didn't find a job lets process the first one.
-                    ProcessThis(currentJobList(0), strLastContact)
-                    UpdateAllJobSteps(strLastContact, JobID + 1, "Processing")
+                    ProcessThis(currentJobList(0), currentJobType)
+                    UpdateAllJobSteps(currentJobType, JobID + 1, "Processing")
                 End If
             End If
         Next
