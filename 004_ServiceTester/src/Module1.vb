@@ -41,15 +41,15 @@ Module Module1
                 If currentJobList.Count <= 0 Then Continue For
 
                 Dim i As Integer
-                Dim JobID As Integer
+                Dim lastAction As Integer
                 Dim started As Boolean = False
-                JobID = currentJobList.Item(0).ChildNodes(1).InnerText
+                lastAction = currentJobList.Item(0).ChildNodes(1).InnerText
 
                 i = 0
                 While (Not (i >= (currentJobList.Count)) And started = False)
                     'NOTE The job ID should change...
                     If (currentJobList.Item(i).Item("GateKeeper").InnerText = "false" Or _
-                       JobID <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
+                       lastAction <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
                         ProcessThis(currentJobList(i), currentJobType)
                         started = True
                     End If
@@ -58,7 +58,7 @@ Module Module1
                 If started = False Then
                     'If we didn't find a job lets process the first one.
                     ProcessThis(currentJobList(0), currentJobType)
-                    UpdateAllJobSteps(currentJobType, JobID + 1, "Processing")
+                    UpdateAllJobSteps(currentJobType, lastAction + 1, "Processing")
                 End If
             End If
         Next
