@@ -331,34 +331,34 @@ Module Module1
     End Function
     Public Function RunAllSTSADMCommands(ByVal xsnFile As String) As Boolean
 
-        Dim strCommand As String
-        Dim strBIN As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN\stsadm.exe"
-        Dim strURL As String = "http://portal.example/"
+        Dim commandline As String
+        Dim STSAdm As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN\stsadm.exe"
+        Dim SiteURL As String = "http://portal.example/"
 
-        strCommand = strBIN & " -o DeActivateFormTemplate -url " & strURL & " -filename " & xsnFile
+        commandline = STSAdm & " -o DeActivateFormTemplate -url " & SiteURL & " -filename " & xsnFile
 
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o RemoveFormTemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o RemoveFormTemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o execadmsvcjobs "
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o execadmsvcjobs "
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o verifyformtemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o verifyformtemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o UploadFormTemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o UploadFormTemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o execadmsvcjobs "
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o execadmsvcjobs "
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o setformtemplateproperty -filename " & xsnFile & " -pn category -pv ""iELS Forms"""
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o setformtemplateproperty -filename " & xsnFile & " -pn category -pv ""iELS Forms"""
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o ActivateFormTemplate -url " & strURL & " -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o ActivateFormTemplate -url " & SiteURL & " -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
 
         Return True
