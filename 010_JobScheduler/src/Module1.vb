@@ -154,14 +154,14 @@ Module Module1
             Dim dbCommand As New SqlClient.SqlCommand(strSQL, objConnection)
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
-            Dim cnData As New DataSet()
+            Dim ds As New DataSet()
             Using objConnection
                 objConnection.Open()
-                dbAdapter.Fill(cnData, "Contact")
+                dbAdapter.Fill(ds, "Contact")
                 objConnection.Close()
             End Using
 
-            Return cnData
+            Return ds
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
                                 EventLogEntryType.Error, 6276)
@@ -176,14 +176,14 @@ Module Module1
             dbCommand.Parameters.AddWithValue("@JobType", If(JobType, String.Empty))
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
-            Dim cnData As New DataSet()
+            Dim ds As New DataSet()
             Using objConnection
                 objConnection.Open()
-                dbAdapter.Fill(cnData, "Maximum")
+                dbAdapter.Fill(ds, "Maximum")
                 objConnection.Close()
             End Using
 
-            Return CInt(cnData.Tables(0).Rows(0).Item(0))
+            Return CInt(ds.Tables(0).Rows(0).Item(0))
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
                                 EventLogEntryType.Error, 6276)
