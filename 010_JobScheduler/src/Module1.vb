@@ -16,7 +16,7 @@ Module Module1
         Dim xmlJobs As New Xml.XmlDocument
         Dim allJobs As String
         Dim xmlCurrentJobType As Xml.XmlNode
-        Dim xmlJobIDList As Xml.XmlNodeList
+        Dim xmlJobList As Xml.XmlNodeList
         Dim intJobIndex As Integer
         Dim currentJobType As String = ""
         allJobs = GetLatestJobs()
@@ -27,27 +27,27 @@ Module Module1
         For Each xmlCurrentJobType In xmlJobs.DocumentElement.ChildNodes
             If currentJobType <> xmlCurrentJobType("name").InnerXml Then
                 currentJobType = xmlCurrentJobType("name").InnerXml
-                xmlJobIDList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
-                If xmlJobIDList.Count > 0 Then
+                xmlJobList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
+                If xmlJobList.Count > 0 Then
                     'Says which job we last checked
                     intJobIndex = 0
                     'Says where the last action processed in that job..
                     'So, we need to remember which job and which action so we can mark it as processed.
                     Dim lastAction As Integer
                     Dim jobHandledAlready As Boolean = False
-                    lastAction = CInt(xmlJobIDList.Item(0).ChildNodes(1).InnerText)
+                    lastAction = CInt(xmlJobList.Item(0).ChildNodes(1).InnerText)
                     'Loop Through all the jobs in this jobtype until we find one to Process
-                    Do While (intJobIndex < xmlJobIDList.Count) And Not jobHandledAlready
-                        If xmlJobIDList.Item(intJobIndex)("GateKeeper").InnerText = "false" Or lastAction <> xmlJobIDList.Item(intJobIndex).ChildNodes(1).InnerText Then
+                    Do While (intJobIndex < xmlJobList.Count) And Not jobHandledAlready
+                        If xmlJobList.Item(intJobIndex)("GateKeeper").InnerText = "false" Or lastAction <> xmlJobList.Item(intJobIndex).ChildNodes(1).InnerText Then
                             'Job Wasn't marked as running then process it for the next step
                             'Or since we checked the other time another service mucked with it and changed the Action No
-                            Call ProcessThis(xmlJobIDList(intJobIndex), currentJobType)
+                            Call ProcessThis(xmlJobList(intJobIndex), currentJobType)
                             jobHandledAlready = True
                         End If
                         intJobIndex += 1
                     Loop
                     If Not jobHandledAlready Then
-                        Call ProcessThis(xmlJobIDList(0), currentJobType)
+                        Call ProcessThis(xmlJobList(0), currentJobType)
                         UpdateAllJobSteps(currentJobType, lastAction + 1, "Processing")
                     End If
                 End If
