@@ -23,11 +23,11 @@ Module Module1
 
     Public Sub CheckJobStatus()
         Dim xmlDoc As New XmlDocument
-        Dim strLastContact As String
+        Dim currentJobType As String
         Dim ContactNode As XmlNode
         Dim currentJobList As XmlNodeList
 
-        strLastContact = ""
+        currentJobType = ""
         xmlDoc.LoadXml(GetLatestJobs)
 
         If xmlDoc.SelectNodes("//Contact").Count = 0 Then Return
@@ -35,30 +35,30 @@ Module Module1
         For Each ContactNode In xmlDoc.DocumentElement.ChildNodes
             'If the contact that requested this op is already 
             ' ... being serviced then lets move on
-            If (strLastContact <> ContactNode.Item("name").InnerXml) Then
-                strLastContact = ContactNode.Item("name").InnerXml
-                currentJobList = xmlDoc.SelectNodes("//Contact[(name=""" & strLastContact & """ and Locked=""false"")]")
+            If (currentJobType <> ContactNode.Item("name").InnerXml) Then
+                currentJobType = ContactNode.Item("name").InnerXml
+                currentJobList = xmlDoc.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
                 If currentJobList.Count <= 0 Then Continue For
 
                 Dim i As Integer
-                Dim JobID As Integer
+                Dim lastAction As Integer
                 Dim started As Boolean = False
-                JobID = currentJobList.Item(0).ChildNodes(1).InnerText
+                lastAction = currentJobList.Item(0).ChildNodes(1).InnerText
 
                 i = 0
                 While (Not (i >= (currentJobList.Count)) And started = False)
                     'NOTE The job ID should change...
                     If (currentJobList.Item(i).Item("GateKeeper").InnerText = "false" Or _
-                       JobID <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
-                        ProcessThis(currentJobList(i), strLastContact)
+                       lastAction <> currentJobList.Item(i).ChildNodes(1).InnerText) Then
+                        ProcessThis(currentJobList(i), currentJobType)
                         started = True
                     End If
                     i += 1
                 End While
                 If started = False Then
                     'If we didn't find a job lets process the first one.
-                    ProcessThis(currentJobList(0), strLastContact)
-                    UpdateAllJobSteps(strLastContact, JobID + 1, "Processing")
+                    ProcessThis(currentJobList(0), currentJobType)
+                    UpdateAllJobSteps(currentJobType, lastAction + 1, "Processing")
                 End If
             End If
         Next
@@ -66,15 +66,15 @@ Module Module1
 
     Public Function ProcessThis(ByVal xmlCurrentJob As XmlNode, ByVal currentJobType As String) As Boolean
         Dim retVal As Boolean
-        Dim ID As Integer
-        Dim FormName, actionname, JobStatus, Source, filename, Server, commandline, batchFilename As String
+        Dim jobTypeID As Integer
+        Dim jobTypeName, actionname, JobStatus, Source, filename, Server, commandline, batchFilename As String
         Dim JobID, CurrentAction As Integer
         Dim LogFileContents As String
         Dim Notification As enumNotifcationLevel
 
         ' Read by name, as the dataset XML leaves out the columns that are NULL.
-        ID = xmlCurrentJob.Item("ID").InnerText
-        FormName = xmlCurrentJob.Item("name").InnerText
+        jobTypeID = xmlCurrentJob.Item("ID").InnerText
+        jobTypeName = xmlCurrentJob.Item("name").InnerText
         JobID = xmlCurrentJob.Item("JobID").InnerText
         CurrentAction = xmlCurrentJob.Item("CurrentAction").InnerText
         actionname = xmlCurrentJob.Item("ActionName").InnerText
@@ -87,22 +87,22 @@ Module Module1
         Dim BinFolder As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN"
         Dim SiteURL As String = "http://portal.intranet.example/"
         LogFileContents = ""
-        Dim ContactName As String = "Dummy"
-        Dim logInfo As String
+        Dim formCategory As String = "Dummy"
+        Dim batchCommand As String
 
         If HasBatchMetaCharacters(filename) Then
-            InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Invalid file name. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+            InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Invalid file name. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
             DeleteJob(JobID)
             Return False
         End If
 
-        logInfo = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", ContactName)
-        logInfo = logInfo & " > " & fileCache & "\logging.log"
+        batchCommand = commandline.Replace("%BIN%", BinFolder).Replace("%Filename%", filename).Replace("%URL%", SiteURL).Replace("%Category%", formCategory)
+        batchCommand = batchCommand & " > " & fileCache & "\logging.log"
 
         batchFilename = fileCache & "\batch.bat"
         Dim tw As System.IO.StreamWriter
         tw = New System.IO.StreamWriter(batchFilename, False)
-        tw.WriteLine(logInfo)
+        tw.WriteLine(batchCommand)
         tw.Close()
 
         Try
@@ -111,24 +111,24 @@ Module Module1
             RetCode = Shell(batchFilename, AppWinStyle.Hide, True, 60000)
             LogFileContents = GetResultsInfo(Notification)
             If RetCode <> 0 Then
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted.", Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
                 DeleteJob(JobID)
                 UpdateJobRunning(JobID, False)
                 Return False
             End If
 
-            Dim MaxResult As Integer = MaximumSubActionStep(currentJobType)
-            If CurrentAction = MaxResult Then
+            Dim subActionMax As Integer = MaximumSubActionStep(currentJobType)
+            If CurrentAction = subActionMax Then
                 DeleteJob(JobID)
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Job Completed Successfully", Source, filename, Server, commandline, LogFileContents, Notification)
             Else
                 'Record Results on Audit
-                InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, logInfo, LogFileContents, Notification)
+                InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Successfully Run SubAction", Source, filename, Server, batchCommand, LogFileContents, Notification)
                 UpdateJobStep(JobID, CurrentAction + 1, "Processing")
             End If
             retVal = True
         Catch ex As Exception
-            InsertAudit(ID, FormName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted. " & ex.Message, Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
+            InsertAudit(jobTypeID, jobTypeName, JobID, CurrentAction, actionname, "Could not run command. Job will be deleted. " & ex.Message, Source, filename, Server, commandline, LogFileContents, enumNotifcationLevel.Errors)
             DeleteJob(JobID)
             UpdateJobRunning(JobID, False)
             retVal = False

@@ -16,7 +16,7 @@ Module Module1
         Dim xmlJobs As New Xml.XmlDocument
         Dim allJobs As String
         Dim xmlCurrentJobType As Xml.XmlNode
-        Dim xmlJobIDList As Xml.XmlNodeList
+        Dim xmlJobList As Xml.XmlNodeList
         Dim intJobIndex As Integer
         Dim currentJobType As String = ""
         allJobs = GetLatestJobs()
@@ -27,27 +27,27 @@ Module Module1
         For Each xmlCurrentJobType In xmlJobs.DocumentElement.ChildNodes
             If currentJobType <> xmlCurrentJobType("name").InnerXml Then
                 currentJobType = xmlCurrentJobType("name").InnerXml
-                xmlJobIDList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
-                If xmlJobIDList.Count > 0 Then
+                xmlJobList = xmlJobs.SelectNodes("//Contact[(name=""" & currentJobType & """ and Locked=""false"")]")
+                If xmlJobList.Count > 0 Then
                     'Says which job we last checked
                     intJobIndex = 0
                     'Says where the last action processed in that job..
                     'So, we need to remember which job and which action so we can mark it as processed.
                     Dim lastAction As Integer
                     Dim jobHandledAlready As Boolean = False
-                    lastAction = CInt(xmlJobIDList.Item(0).ChildNodes(1).InnerText)
+                    lastAction = CInt(xmlJobList.Item(0).ChildNodes(1).InnerText)
                     'Loop Through all the jobs in this jobtype until we find one to Process
-                    Do While (intJobIndex < xmlJobIDList.Count) And Not jobHandledAlready
-                        If xmlJobIDList.Item(intJobIndex)("GateKeeper").InnerText = "false" Or lastAction <> xmlJobIDList.Item(intJobIndex).ChildNodes(1).InnerText Then
+                    Do While (intJobIndex < xmlJobList.Count) And Not jobHandledAlready
+                        If xmlJobList.Item(intJobIndex)("GateKeeper").InnerText = "false" Or lastAction <> xmlJobList.Item(intJobIndex).ChildNodes(1).InnerText Then
                             'Job Wasn't marked as running then process it for the next step
                             'Or since we checked the other time another service mucked with it and changed the Action No
-                            Call ProcessThis(xmlJobIDList(intJobIndex), currentJobType)
+                            Call ProcessThis(xmlJobList(intJobIndex), currentJobType)
                             jobHandledAlready = True
                         End If
                         intJobIndex += 1
                     Loop
                     If Not jobHandledAlready Then
-                        Call ProcessThis(xmlJobIDList(0), currentJobType)
+                        Call ProcessThis(xmlJobList(0), currentJobType)
                         UpdateAllJobSteps(currentJobType, lastAction + 1, "Processing")
                     End If
                 End If
@@ -56,7 +56,7 @@ Module Module1
     End Sub
 
     Public Function ProcessThis(ByVal xmlCurrentJob As Xml.XmlNode, ByVal currentJobType As String) As Boolean
-        Dim strBat, strCommand As String
+        Dim batchFilename, batchCommand As String
         Dim NotificationLevel As enumNotifcationLevel
         Dim runResult As Integer
         ' Columns are read by name, as the dataset XML leaves out those that are NULL.
@@ -66,33 +66,33 @@ Module Module1
         Dim actionID As Integer = CInt(xmlCurrentJob("CurrentAction").InnerText)
         Dim actionName As String = xmlCurrentJob("ActionName").InnerText
 
-        Dim jobSource As String = If(xmlCurrentJob("Status")?.InnerText, "")
-        Dim jobServer As String = If(xmlCurrentJob("Source")?.InnerText, "")
+        Dim jobStatus As String = If(xmlCurrentJob("Status")?.InnerText, "")
+        Dim jobSource As String = If(xmlCurrentJob("Source")?.InnerText, "")
         Dim jobFileName As String = If(xmlCurrentJob("Filename")?.InnerText, "")
         Dim subActionCommandLine As String = xmlCurrentJob("CommandLine").InnerText
-        Dim jobFilter As String = If(xmlCurrentJob("Server")?.InnerText, "")
+        Dim jobServer As String = If(xmlCurrentJob("Server")?.InnerText, "")
         Dim results As String = ""
 
         ' substitute appropriate values from settings file (eventually configuration)
-        strCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobFilter).Replace("%Category%", FormCategory))
+        batchCommand = (subActionCommandLine.Replace("%LOCALBIN%", My.Application.Info.DirectoryPath).Replace("%BIN%", SharePointBINPath).Replace("%Filename%", jobFileName).Replace("%URL%", jobServer).Replace("%Category%", FormCategory))
         ' Add execution command here:
         ' before each execution create the bat file.
-        strCommand = strCommand & " > " & fileCache & "\logging.log"
+        batchCommand = batchCommand & " > " & fileCache & "\logging.log"
 
-        strBat = fileCache & "\batch.bat"
+        batchFilename = fileCache & "\batch.bat"
 
-        Dim sw As New System.IO.StreamWriter(strBat, False)
-        sw.WriteLine(strCommand)
+        Dim sw As New System.IO.StreamWriter(batchFilename, False)
+        sw.WriteLine(batchCommand)
         sw.Close()
 
         Try
             UpdateJobRunning(jobID, True)
-            runResult = Shell(strBat, AppWinStyle.Hide, True, 240000)
+            runResult = Shell(batchFilename, AppWinStyle.Hide, True, 240000)
             results = GetResultsInfo(NotificationLevel)
 
             If runResult <> 0 Then
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted.", _
-                        jobServer, jobFileName, jobFilter, subActionCommandLine, results, enumNotifcationLevel.Errors)
+                        jobSource, jobFileName, jobServer, subActionCommandLine, results, enumNotifcationLevel.Errors)
                 ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
                 DeleteJob(jobID)
                 UpdateJobRunning(jobID, False)
@@ -104,16 +104,16 @@ Module Module1
             If actionID = subActionMax Then
                 DeleteJob(jobID)
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Job Completed Successfully", _
-                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, batchCommand, results, NotificationLevel)
             Else
                 InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Successfully Run SubAction", _
-                            jobServer, jobFileName, jobFilter, strCommand, results, NotificationLevel)
+                            jobSource, jobFileName, jobServer, batchCommand, results, NotificationLevel)
                 UpdateJobStep(jobID, actionID + 1, "Processing")
             End If
             Return True
         Catch ex As Exception
             InsertAudit(jobTypeID, jobTypeName, jobID, actionID, actionName, "Could not run command. Job will be deleted. " & ex.Message, _
-                        jobServer, jobFileName, jobFilter, strCommand, results, enumNotifcationLevel.Errors)
+                        jobSource, jobFileName, jobServer, batchCommand, results, enumNotifcationLevel.Errors)
             ' or don't delete - keep it around for someone to figure out why it failed and run it again per config
             DeleteJob(jobID)
             UpdateJobRunning(jobID, False)
@@ -154,14 +154,14 @@ Module Module1
             Dim dbCommand As New SqlClient.SqlCommand(strSQL, objConnection)
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
-            Dim cnData As New DataSet()
+            Dim ds As New DataSet()
             Using objConnection
                 objConnection.Open()
-                dbAdapter.Fill(cnData, "Contact")
+                dbAdapter.Fill(ds, "Contact")
                 objConnection.Close()
             End Using
 
-            Return cnData
+            Return ds
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
                                 EventLogEntryType.Error, 6276)
@@ -176,14 +176,14 @@ Module Module1
             dbCommand.Parameters.AddWithValue("@JobType", If(JobType, String.Empty))
             Dim dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
 
-            Dim cnData As New DataSet()
+            Dim ds As New DataSet()
             Using objConnection
                 objConnection.Open()
-                dbAdapter.Fill(cnData, "Maximum")
+                dbAdapter.Fill(ds, "Maximum")
                 objConnection.Close()
             End Using
 
-            Return CInt(cnData.Tables(0).Rows(0).Item(0))
+            Return CInt(ds.Tables(0).Rows(0).Item(0))
         Catch ex As Exception
             EventLog.WriteEntry("InfoPath Publisher Job Scheduler", ex.Message & vbCrLf & "Stack Trace:" & ex.StackTrace, _
                                 EventLogEntryType.Error, 6276)
@@ -331,34 +331,34 @@ Module Module1
     End Function
     Public Function RunAllSTSADMCommands(ByVal xsnFile As String) As Boolean
 
-        Dim strCommand As String
-        Dim strBIN As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN\stsadm.exe"
-        Dim strURL As String = "http://portal.example/"
+        Dim commandline As String
+        Dim STSAdm As String = "C:\Program Files\Common Files\microsoft shared\Web Server Extensions\12\BIN\stsadm.exe"
+        Dim SiteURL As String = "http://portal.example/"
 
-        strCommand = strBIN & " -o DeActivateFormTemplate -url " & strURL & " -filename " & xsnFile
+        commandline = STSAdm & " -o DeActivateFormTemplate -url " & SiteURL & " -filename " & xsnFile
 
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o RemoveFormTemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o RemoveFormTemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o execadmsvcjobs "
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o execadmsvcjobs "
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o verifyformtemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o verifyformtemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o UploadFormTemplate -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o UploadFormTemplate -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o execadmsvcjobs "
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o execadmsvcjobs "
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o setformtemplateproperty -filename " & xsnFile & " -pn category -pv ""iELS Forms"""
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o setformtemplateproperty -filename " & xsnFile & " -pn category -pv ""iELS Forms"""
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
-        strCommand = strBIN & " -o ActivateFormTemplate -url " & strURL & " -filename " & xsnFile
-        Shell(strCommand, AppWinStyle.NormalFocus, True, 120000)
+        commandline = STSAdm & " -o ActivateFormTemplate -url " & SiteURL & " -filename " & xsnFile
+        Shell(commandline, AppWinStyle.NormalFocus, True, 120000)
 
 
         Return True
